@@ -14,6 +14,13 @@ Public Class Form_MeasRange
     ''' Last-dimension indices for the lower and upper limit in every table.
     ''' </summary>
     Private Const _MAX As Integer = 1
+    ''' <summary>
+    ''' Model values, which are also the Cbx_Model item indices.
+    ''' </summary>
+    Private Const MODEL_IM3570 As Integer = modelpar.IM3570
+    Private Const MODEL_IM3523 As Integer = modelpar.IM3523
+    Private Const MODEL_IM3536 As Integer = modelpar.IM3536
+    Private Const MODEL_IM7580 As Integer = modelpar.IM7580
 
     'Form load
     'OPEN/CLOSE Event

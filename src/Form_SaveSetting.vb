@@ -562,6 +562,49 @@ Public Class Form_SaveSetting
     End Function
 
     ''' <summary>
+    ''' Reads the common setup (basic, Rdc, range sync, application, comparator and BIN tables) in
+    ''' the order Load sends it back. Returns False if the instrument reports a command error.
+    ''' </summary>
+    Private Function CommonSettingSave(ByVal panelno As Integer) As Boolean
+        TableSettingSave(BasicSetup_IM3523, BasicSetupSave, panelno, CommonSettingData(panelno))
+        TableSettingSave(DcrSetup_IM3523, DcrSetupSave, panelno, CommonSettingData(panelno))
+        TableSettingSave(RangeSync_IM3523, RangeSyncSave, panelno, CommonSettingData(panelno))
+        TableSettingSave(ApplSetup_IM3523, ApplSetupSave, panelno, CommonSettingData(panelno))
+        TableSettingSave(Comp_IM3523, CompSave, panelno, CommonSettingData(panelno))
+        TableSettingSave(Bin_IM3523, BinSave, panelno, CommonSettingData(panelno))
+
+        Return CheckCommandErr()
+    End Function
+
+    ''' <summary>
+    ''' Reads the adjustment setup (cable, open, short and load correction, scaling and the
+    ''' correction data). Returns False if the instrument reports a command error.
+    ''' </summary>
+    Private Function AdjustSettingSave(ByVal panelno As Integer) As Boolean
+        TableSettingSave(Adjust_IM3523, AdjustSave, panelno, AdjustSettingData(panelno))
+        TableSettingSave(AdjustLoad_IM3523, AdjustLoadSave, panelno, AdjustSettingData(panelno))
+        WriteReadData(AdjustLoadRet_IM3523(1), AdjustLoadRetSave(panelno), 5000, True)
+        AdjustSettingData(panelno).Add(New KeyValuePair(Of String, String)(AdjustLoadRet_IM3523(0).Trim, AdjustLoadRetSave(panelno)))
+        TableSettingSave(ScaleData_IM3523, ScaleDataSave, panelno, AdjustSettingData(panelno))
+        TableSettingSave(OpenData_IM3523, OpenDataSave, panelno, AdjustSettingData(panelno))
+        TableSettingSave(ShortData_IM3523, ShortDataSave, panelno, AdjustSettingData(panelno))
+        TableSettingSave(LoadData_IM3523, LoadDataSave, panelno, AdjustSettingData(panelno))
+
+        Return CheckCommandErr()
+    End Function
+
+    ''' <summary>
+    ''' Sends each query of column 1, keeps the reply in the panel's row of the save array and adds
+    ''' it to the list under the column 0 key, as the sub setup loop does.
+    ''' </summary>
+    Private Sub TableSettingSave(ByVal Table(,) As String, ByVal TableSave(,) As String, ByVal panelno As Integer, ByVal SettingData As List(Of KeyValuePair(Of String, String)))
+        For i As Integer = 0 To Table.GetLength(0) - 1
+            WriteReadData(Table(i, 1), TableSave(panelno, i), 5000, True)
+            SettingData.Add(New KeyValuePair(Of String, String)(Table(i, 0).Trim, TableSave(panelno, i)))
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Sends the pairs in list order. An error does not stop the loop, and any error makes the
     ''' result False.
     ''' </summary>

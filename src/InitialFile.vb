@@ -165,28 +165,6 @@ Public Class InitialFile
     Private Const DefaultDateSeparator As String = "/"
     Private Const DefaultTimeSeparator As String = ":"
 
-    <DllImport("KERNEL32.DLL", CharSet:=CharSet.Auto)> _
-    Private Shared Function GetPrivateProfileString(lpAppName As String, lpKeyName As String, lpDefault As String, lpReturnedString As StringBuilder, nSize As Integer, lpFileName As String) As Integer
-    End Function
-
-    <DllImport("KERNEL32.DLL")> _
-    Private Shared Function WritePrivateProfileString(lpAppName As String, lpKeyName As String, lpString As String, lpFileName As String) As Integer
-    End Function
-
-    <DllImport("KERNEL32.DLL", CharSet:=CharSet.Auto)>
-    Private Shared Function GetPrivateProfileInt(lpAppName As String, lpKeyName As String, nDefault As Integer, lpFileName As String) As Integer
-    End Function
-
-    <DllImport("KERNEL32.DLL", CharSet:=CharSet.Auto)>
-    Private Shared Function GetPrivateProfileSection(lpAppName As String, lpReturnedString As String, nSize As Integer, lpFileName As String) As Integer
-    End Function
-
-    <DllImport("KERNEL32.DLL", CharSet:=CharSet.Auto)>
-    Private Shared Function WritePrivateProfileSection(lpAppName As String, lpString As String, lpFileName As String) As Boolean
-    End Function
-
-    <DllImport("KERNEL32.DLL", CharSet:=CharSet.Auto)>
-    Private Shared Function GetPrivateProfileSectionNames(lpszReturnBuffer As String, nSize As Integer, lpFileName As String) As Integer
-    End Function
+    ' The six KERNEL32 private-profile functions are the managed ones of Kernel32Ini (stubs/).
 
 End Class

@@ -335,7 +335,6 @@ Module StringExtensions
     ''' <param name="ObjectValue">Object Value</param>
     ''' <returns>String Type Value</returns>
     ''' <remarks></remarks>
-    <Runtime.CompilerServices.Extension()>
     Public Function ValueToString(ByVal ObjectValue As Object) As String
         ' As with ValueCStr(Object), this uses the current culture and throws on Nothing.
         Return (ObjectValue.ToString())

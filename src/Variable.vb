@@ -4,22 +4,34 @@ Module Variable
     ''' Member order gives the Integer values stored in Model. Inserting a member renumbers every
     ''' member after it.
     ''' </summary>
-    Enum _MODEL
+    Enum modelpar
         IM3570
         IM3523
         IM3533
-        IM353301
+        IM3533_01
         IM3536
         IM3590
         IM7580
         LCR3511
-        OHTER
+        UnknownModel
     End Enum
 
-    Enum _MODE
-        LCR
-        ANALYZER
-        TRANSFORMER
+    Enum modetype
+        Meas
+        Ana
+        Trans
+    End Enum
+
+    ''' <summary>
+    ''' Rows of the TRANSFORMER parameter dialog (GetParaStr).
+    ''' </summary>
+    Enum summarybtntype
+        Trans_ZG
+        Trans_A
+    End Enum
+
+    Enum ModelIMSelect
+        _IM3523 = modelpar.IM3523
     End Enum
 
     ''' <summary>
@@ -49,6 +61,13 @@ Module Variable
         N
         M
         DIF
+        ' Accuracy and range calculators (ConvToZPH, ConvToPara): the order of their Select Case.
+        ZTD = 0
+        CPD = 1
+        CSD = 2
+        LPD = 3
+        LSD = 4
+        R = 5
     End Enum
 
     Enum PARAMETER_IM7580
@@ -1094,7 +1113,7 @@ Module Variable
         ' Stays True unless a branch returns a message or blank.
         display = True
         Select Case Model
-            Case _MODEL.IM7580
+            Case modelpar.IM7580
                 Select Case status
                     Case "0"
                         value = ConvertExp(value)
@@ -1123,7 +1142,7 @@ Module Variable
                 End Select
             ' For LCR3511 the status argument is ignored. Overflow is judged from the value text
             ' alone, so para must use PARAMETER_LCR3511 numbering.
-            Case _MODEL.LCR3511
+            Case modelpar.LCR3511
                 If CheckStatusForLCR3511(value, para) = OFLERR Then
                     value = "O.F/U.F"
                     display = False
@@ -1134,7 +1153,7 @@ Module Variable
                 ' PARAMETER.T is 16, but in PARAMETER_IM3536 16 is S, so excluding IM3536 keeps
                 ' its S out of this branch. For T the status is never consulted and the function
                 ' returns early. And evaluates both sides.
-                If Model <> _MODEL.IM3536 And para = PARAMETER.T Then
+                If Model <> modelpar.IM3536 And para = PARAMETER.T Then
                     Dim valid As Boolean
                     ' This is an exact Double comparison with 9.99999E+33. Any other value, even a
                     ' nearby one, is converted and shown as a number.
@@ -1160,7 +1179,7 @@ Module Variable
                         ' DSPOUT with 9.99999E+33 becomes " --- " only in transformer mode. In the
                         ' other modes the value is still converted and display stays True.
                         Select Case mode
-                            Case _MODE.TRANSFORMER
+                            Case modetype.Trans
                                 Dim valid As Boolean
                                 If StringToDouble(value, valid) = 9.99999E+33 Then
                                     value = " --- "
@@ -1186,7 +1205,7 @@ Module Variable
                     ' side.
                     Case HBCERR
                         Select Case Model
-                            Case _MODEL.IM3570
+                            Case modelpar.IM3570
                                 value = "H NO CNTCT"
                             Case Else
                                 value = "NC B H"
@@ -1194,7 +1213,7 @@ Module Variable
                         display = False
                     Case LBCERR
                         Select Case Model
-                            Case _MODEL.IM3570
+                            Case modelpar.IM3570
                                 value = "L NO CNTCT"
                             Case Else
                                 value = "NC B L"
@@ -1202,7 +1221,7 @@ Module Variable
                         display = False
                     Case BBCERR
                         Select Case Model
-                            Case _MODEL.IM3570
+                            Case modelpar.IM3570
                                 value = "HL NO CNTCT"
                             Case Else
                                 value = "NC B HL"
@@ -1210,7 +1229,7 @@ Module Variable
                         display = False
                     Case HACERR
                         Select Case Model
-                            Case _MODEL.IM3570
+                            Case modelpar.IM3570
                                 value = "H NO CNTCT"
                             Case Else
                                 value = "NC A H"
@@ -1218,7 +1237,7 @@ Module Variable
                         display = False
                     Case LACERR
                         Select Case Model
-                            Case _MODEL.IM3570
+                            Case modelpar.IM3570
                                 value = "L NO CNTCT"
                             Case Else
                                 value = "NC A L"
@@ -1226,7 +1245,7 @@ Module Variable
                         display = False
                     Case BACERR
                         Select Case Model
-                            Case _MODEL.IM3570
+                            Case modelpar.IM3570
                                 value = "HL NO CNTCT"
                             Case Else
                                 value = "NC A HL"
@@ -1331,7 +1350,7 @@ Module Variable
         Dim maxpara As Integer = Variable_lib.GetMaxParameter()
 
         Select Case Model
-            Case _MODEL.IM3536
+            Case modelpar.IM3536
                 For i = 0 To maxpara
                     If Not para(i) = PARAMETER.DC And para(i) <> PARAMETER.OFF Then
                         ac = True
@@ -1341,14 +1360,14 @@ Module Variable
                     End If
                 Next
             ' Every set slot counts as AC here, so this model never yields DC or ACDC.
-            Case _MODEL.IM7580
+            Case modelpar.IM7580
                 For i = 0 To maxpara
                     If para(i) <> PARAMETER.OFF Then
                         ac = True
                     End If
                 Next
             ' Always AC, whatever para holds, even when every slot is OFF.
-            Case _MODEL.LCR3511
+            Case modelpar.LCR3511
                 ac = True
                 dc = False
             Case Else

@@ -1,0 +1,26 @@
+Imports Microsoft.VisualBasic.ApplicationServices
+
+Namespace My
+
+    ' The following events are available for MyApplication:
+    ' Startup: Raised when the application starts, before the startup form is created.
+    Partial Friend Class MyApplication
+
+        ''' <summary>
+        ''' Takes the OS language before Form_Main's LanguageSet changes the thread culture: the
+        ''' "AUTO" language follows it among Japanese, Chinese and English.
+        ''' </summary>
+        Private Sub MyApplication_Startup(ByVal sender As Object, ByVal e As StartupEventArgs) Handles Me.Startup
+            Select Case Globalization.CultureInfo.CurrentUICulture.TwoLetterISOLanguageName
+                Case "ja"
+                    defaultlang = "ja-JP"
+                Case "zh"
+                    defaultlang = "zh-Hans"
+                Case Else
+                    defaultlang = "en-US"
+            End Select
+        End Sub
+
+    End Class
+
+End Namespace
