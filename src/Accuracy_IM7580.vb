@@ -1,5 +1,5 @@
 ''' <summary>
-''' Holds one accuracy calculation. Inputs are Freq in Hz, Power in dBm and Rate (0=FAST to
+''' Holds one accuracy calculation. Inputs are Freq in MHz, Power in dBm and Rate (0=FAST to
 ''' 3=SLOW2). Results stay as last computed until a Calc method runs again.
 ''' </summary>
 Public Class Accuracy_IM7580
@@ -198,7 +198,7 @@ Public Class Accuracy_IM7580
   'Description:
   '              コンストラクタ
   'Arguments:
-  '           Freq  - Frequency(Hz)
+  '           Freq  - Frequency(MHz)
   '           Power - Meas Signal level(dBm)
   '           Rate  - Measuration Rate
   '------------------------------------------------------------------------
@@ -229,7 +229,7 @@ Public Class Accuracy_IM7580
   '              パラメータの設定
   '             パラメータを変更した時に使用する
   'Arguments:
-  '           Freq  - Frequency(Hz)
+  '           Freq  - Frequency(MHz)
   '           Power - Meas Signal level(dBm)
   '           Rate  - Measuration Rate
   '------------------------------------------------------------------------
@@ -256,7 +256,7 @@ Public Class Accuracy_IM7580
 
     Try
       ' At -7 dBm and above the table gives a fixed term. Below it the term grows as power falls.
-      ' Exactly 100 Hz counts as the low-frequency case.
+      ' Exactly 100 MHz counts as the low-frequency case.
       If Me.Power >= -7 Then
         If Me.Freq <= 100 Then
           Select Case Me.Rate
@@ -368,7 +368,7 @@ Public Class Accuracy_IM7580
         ETmp = 3.0 * (10 ^ ((-0.048 * Me.Power) + bTmp))
       End If
 
-      ' Example: Power 0, Rate 1, Freq 1000: (20 + 9 + 500) / 1000 = 0.529.
+      ' Example: Power 0, Rate 1, Freq 100: (20 + 9 + 50) / 1000 = 0.079.
       Zs = (20.0 + ETmp + 0.5 * Me.Freq) / 1000.0
     Catch ex As Exception
       ErrorMessage = ex.Message
@@ -420,7 +420,7 @@ Public Class Accuracy_IM7580
         ETmp = 3.0 * (10 ^ ((-0.046 * Me.Power) + bTmp))
       End If
 
-      ' Example: Power 0, Rate 2, Freq 1000: (30 + 3.3 + 150) / 1000000 ≈ 1.833E-4.
+      ' Example: Power 0, Rate 2, Freq 100: (30 + 3.3 + 15) / 1000000 ≈ 4.83E-5.
       Yo = (30.0 + ETmp + 0.15 * Me.Freq) / 1000000.0
     Catch ex As Exception
       ErrorMessage = ex.Message
@@ -442,8 +442,8 @@ Public Class Accuracy_IM7580
   Public Function CalcEb(ByVal Z As Double) As Boolean
     Dim Ret As Boolean = True
     Try
-      ' Reads Zs and Yo, so CalcZs and CalcYo must run first. Example: Zs 0.529, Yo 1.833E-4, Z
-      ' 50: (0.01058 + 0.00917) * 100 ≈ 1.97. Z = 0 gives an infinite result rather than False,
+      ' Reads Zs and Yo, so CalcZs and CalcYo must run first. Example: Zs 0.079, Yo 4.83E-5, Z
+      ' 50: (0.00158 + 0.002415) * 100 ≈ 0.40. Z = 0 gives an infinite result rather than False,
       ' since Double division does not throw.
       Eb = (Zs / Math.Abs(Z) + Yo * Math.Abs(Z)) * 100.0
 

@@ -1034,6 +1034,8 @@ Public Class Form_Analyzer_Set
     ''' during Load.
     ''' </summary>
     Private Sub Tab_ANA_sweeppoint_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Tab_ANA_sweeppoint.SelectedIndexChanged
+        ' Mono raises this while Load rebuilds the tab list, before the source list is filled.
+        If Cbx_ANA_Source.SelectedIndex < 0 Then Exit Sub
         Call InitSweepPointText()
         Call InitControlEnable()
         Select Case Tab_ANA_sweeppoint.SelectedIndex

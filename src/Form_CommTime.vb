@@ -102,6 +102,7 @@ Public Class Form_CommTime
                 ' The flag is checked only after a full exchange, so the current request always
                 ' completes; clearing it keeps the next run from stopping at once.
                 flg_cancel = False
+                aveCount = ave      'exchanges done
                 Exit For
             End If
         Next

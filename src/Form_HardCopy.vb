@@ -114,7 +114,7 @@ Public Class Form_HardCopy
         'Get the *IDN? response (COM)
         Cmd = "*IDN?"
         SerialPort.Write(Cmd + vbCrLf)
-        For i = 1 To 12
+        For i = 1 To Model_IM3523.Length
             Data_ReadByte(0) = SerialPort.ReadByte
             IdnStr += Convert.ToChar(Data_ReadByte(0))
         Next
@@ -253,8 +253,8 @@ COM_End1:
                 Cbx_comport.Items.Add(kvp.Value)
 
                 ' When several entries contain "BRILAVEL", the last one in sorted order ends up
-                ' selected.
-                If kvp.Value.IndexOf("BRILAVEL") >= 0 Then
+                ' selected; with none, the first entry stays selected.
+                If kvp.Value.IndexOf("BRILAVEL") >= 0 Or count = 0 Then
                     Cbx_comport.SelectedIndex = count
                 End If
 

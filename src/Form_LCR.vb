@@ -945,8 +945,6 @@ Public Class Form_LCR
             Case 7
                 Btn_LCR_para1.Text = Variable.paralabel_LCR3511(Variable.para(0))
                 Btn_LCR_para2.Text = Variable.paralabel_LCR3511(Variable.para(1))
-                Btn_LCR_para3.Text = Variable.paralabel_LCR3511(Variable.para(2))
-                Btn_LCR_para4.Text = Variable.paralabel_LCR3511(Variable.para(3))
             Case Else
                 Btn_LCR_para1.Text = Variable.paralabel_All(Variable.para(0))
                 Btn_LCR_para2.Text = Variable.paralabel_All(Variable.para(1))

@@ -6,6 +6,7 @@ Public Class Form_LCR_Interval
         Me.Icon = My.Resources.LCR
         InitPara()
         UpdateLabel()
+        BtnEnable()
     End Sub
 
     'initialize parameters

@@ -4,6 +4,7 @@ Public Class Form_LCR_ReturnKey
     Private Sub Form_LCR_ReturnKey_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = My.Resources.LCR
         InitPara()
+        BtnEnable()
     End Sub
 
     Private Sub InitPara()

@@ -441,6 +441,10 @@ Public Class Form_LCR_Set
         pntLabel.Offset(0, OFFSET_Y)
         pntItem.Offset(0, OFFSET_Y)
 
+        '---3511---
+        Lbl_LCR_CIRCUIT.Visible = False
+        Cbx_LCR_CIRCUIT_auto.Visible = False
+        Cbx_LCR_CIRCUIT.Visible = False
     End Sub
 
     Private Sub InitDC()
@@ -1163,6 +1167,7 @@ Public Class Form_LCR_Set
         '----------------------------------------------------------------------------
 
         Cbx_LCR_LIMIT.SelectedIndex = Variable.limit
+        Lbl_LCR_LIMIT_unit.Text = Variable.limitunitStr(Variable.level)
 
         Select Case Variable.level
             Case 0
@@ -1190,6 +1195,7 @@ Public Class Form_LCR_Set
         '   InitLimit_dc
         '----------------------------------------------------------------------------
         Cbx_LCR_LIMIT_dc.SelectedIndex = Variable.limit_dc
+        Lbl_LCR_LIMIT_unit_dc.Text = Variable.limitunitStr(Variable.level_dc)
 
         Select Case Variable.level_dc
             Case 0

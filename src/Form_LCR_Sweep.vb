@@ -28,6 +28,7 @@ Public Class Form_LCR_Sweep
 
         'Initialize Label
         UpdateLabel()
+        BtnEnable()
 
     End Sub
 

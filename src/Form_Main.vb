@@ -472,8 +472,6 @@ Public Class Form_Main
             Form_CommTime.ShowDialog()
             Form_CommTime.Dispose()
             Me.Visible = True
-        Else
-            InterfaceNG()
         End If
         Call PortClose()        'ポートを閉じる
     End Sub
@@ -526,8 +524,6 @@ Public Class Form_Main
             Form_SaveSetting.ShowDialog()
             Form_SaveSetting.Dispose()
             Me.Visible = True
-        Else
-            InterfaceNG()
         End If
         Call PortClose()        'ポートを閉じる
     End Sub
@@ -539,8 +535,6 @@ Public Class Form_Main
             Form_LoadSetting.ShowDialog()
             Form_LoadSetting.Dispose()
             Me.Visible = True
-        Else
-            InterfaceNG()
         End If
         Call PortClose()        'ポートを閉じる
     End Sub

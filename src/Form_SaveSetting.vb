@@ -371,10 +371,15 @@ Public Class Form_SaveSetting
         Dim SaveTypeChoice As New DataTable("TypeTable")
         SaveTypeChoice.Columns.Add("Display", GetType(String))
         SaveTypeChoice.Columns.Add("Value", GetType(Integer))
+        ' The texts are the _PANELTYPE names: Mono's combo cell keeps the chosen text converted to
+        ' the type of the cell's value (_PANELTYPE), not the ValueMember.
         SaveTypeChoice.Rows.Add("OFF", _PANELTYPE.OFF)
         SaveTypeChoice.Rows.Add("ALL", _PANELTYPE.ALL)
-        SaveTypeChoice.Rows.Add("HARD", _PANELTYPE.HARDWARE)
-        SaveTypeChoice.Rows.Add("ADJ", _PANELTYPE.ADJUST)
+        SaveTypeChoice.Rows.Add("HARDWARE", _PANELTYPE.HARDWARE)
+        SaveTypeChoice.Rows.Add("ADJUST", _PANELTYPE.ADJUST)
+        ' The form's BindingContext exists before the first edit (Mono creates it then, and the
+        ' re-binding that follows ends that edit at once).
+        Me.BindingContext = New BindingContext
 
         For i = 0 To NUM_DGV - 1
             TypeColumn(i) = New DataGridViewComboBoxColumn
@@ -389,7 +394,7 @@ Public Class Form_SaveSetting
             DgvPanel(i).Columns.Add(TypeColumn(i))
 
             DgvPanel(i).RowHeadersWidth = 20    ' Column Width
-            DgvPanel(i).RowTemplate.Height = 17 ' Row Height
+            DgvPanel(i).RowTemplate.Height = 18 ' Row Height (Mono draws no text in lower rows)
             ' Column 0 is the designer's number column and column 1 is the Type column added
             ' above.
             DgvPanel(i).Columns(0).DefaultCellStyle.BackColor = Color.LightGray

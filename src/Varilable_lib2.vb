@@ -244,8 +244,8 @@ Module Varilable_lib2
                     val_main = (Math.Abs(z) * Math.Sin(phr)) / omega
                     val_sub = Math.Abs(Math.Sin(phd)) / Math.Cos(phd)
                 Case PARAMETER.LSD
-                    ' This is algebraically |Z|·sin(phr)/omega, the same as LPD above. The series
-                    ' and parallel inductance values therefore come out equal.
+                    ' This is algebraically |Z|/(omega·sin(phr)), the parallel inductance. It equals
+                    ' the series value of LPD above only at ±90°.
                     val_main = -1 / (omega * (Math.Sin(-1 * phr) / Math.Abs(z)))
                     val_sub = Math.Abs(Math.Sin(phd)) / Math.Cos(phd)
             End Select

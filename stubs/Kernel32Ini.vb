@@ -95,7 +95,9 @@ Module Kernel32Ini
     End Function
 
     Private Sub WriteLines(fileName As String, lines As List(Of String))
-        File.WriteAllText(fileName, String.Join(vbCrLf, lines) & vbCrLf, Encoding.Default)
+        ' Bytes without a preamble: Mono's Encoding.Default (UTF-8) would otherwise start the file
+        ' with a byte order mark, which Windows' profile functions do not write.
+        File.WriteAllBytes(fileName, Encoding.Default.GetBytes(String.Join(vbCrLf, lines) & vbCrLf))
     End Sub
 
     Private Function IsSectionLine(line As String) As Boolean

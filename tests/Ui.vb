@@ -15,6 +15,7 @@ Public Module Ui
     Private ReadOnly Expected As New Queue(Of Tuple(Of Func(Of Form, Boolean), Action(Of Form)))
     Private WithEvents Poll As Windows.Forms.Timer
     Private UiThread As Thread
+    Private Failure As Exception
 
     ''' <summary>Runs body on the UI thread and waits for it; exceptions come back to the caller.</summary>
     Public Sub Run(ByVal body As Action)
@@ -27,21 +28,24 @@ Public Module Ui
             UiThread.SetApartmentState(ApartmentState.STA)
             UiThread.Start()
         End If
-        Dim failure As Exception = Nothing
         Using done As New ManualResetEventSlim()
             Work.Add(Sub()
                          Try
                              Expected.Clear()
+                             Failure = Nothing
+                             If Poll Is Nothing Then Poll = New Windows.Forms.Timer With {.Interval = 50}
+                             Poll.Start()
                              body()
                          Catch ex As Exception
-                             failure = ex
+                             If Failure Is Nothing Then Failure = ex
                          Finally
+                             Poll.Stop()
                              done.Set()
                          End Try
                      End Sub)
             If Not done.Wait(TimeSpan.FromMinutes(5)) Then Throw New TimeoutException("UI test body did not finish")
         End Using
-        If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
+        If Failure IsNot Nothing Then ExceptionDispatchInfo.Capture(Failure).Throw()
     End Sub
 
     ''' <summary>When a visible form of type T opens (modal or not), act on it once.</summary>
@@ -61,8 +65,6 @@ Public Module Ui
 
     Public Sub Expect(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
         Expected.Enqueue(Tuple.Create(match, act))
-        If Poll Is Nothing Then Poll = New Windows.Forms.Timer With {.Interval = 50}
-        Poll.Start()
     End Sub
 
     ''' <summary>True when every expected window has been met.</summary>
@@ -73,15 +75,35 @@ Public Module Ui
     End Property
 
     Private Sub Poll_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Poll.Tick
-        If Expected.Count = 0 Then
-            Poll.Stop()
+        Dim top As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible)
+        If top Is Nothing Then Return
+        If top.GetType().Name = "MessageBoxForm" AndAlso (Expected.Count = 0 OrElse Not Expected.Peek().Item1(top)) Then
+            ' A message nobody expected fails the test instead of blocking it.
+            If Failure Is Nothing Then Failure = New Xunit.Sdk.XunitException("Unexpected message: " & MessageText(top))
+            AllControls(top).OfType(Of Button)().First().PerformClick()
             Return
         End If
-        Dim top As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible)
-        If top IsNot Nothing AndAlso Expected.Peek().Item1(top) Then
+        If Expected.Count > 0 AndAlso Expected.Peek().Item1(top) Then
             Dim handler = Expected.Dequeue()
-            handler.Item2.Invoke(top)
+            ' Posted, not run inside the tick: Mono holds a timer back while its tick is busy, and
+            ' the handler may open nested modal windows that need further answers.
+            top.BeginInvoke(New Action(Sub()
+                                           Try
+                                               handler.Item2.Invoke(top)
+                                           Catch ex As Exception
+                                               Abort(ex)
+                                           End Try
+                                       End Sub))
         End If
+    End Sub
+
+    ''' <summary>Keeps the first failure of a handler and closes every window so the body returns.</summary>
+    Private Sub Abort(ByVal ex As Exception)
+        If Failure Is Nothing Then Failure = ex
+        Expected.Clear()
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().Reverse().Where(Function(x) x.Visible).ToList()
+            f.Close()
+        Next
     End Sub
 
     ''' <summary>The text of Mono's message box window (kept in a private field).</summary>

@@ -19,6 +19,11 @@ Namespace My
                 Case Else
                     defaultlang = "en-US"
             End Select
+            ' Mono saves a setting that was never assigned during the run as an empty value, so
+            ' each keeps its own value by being assigned it.
+            For Each setting As Configuration.SettingsProperty In My.Settings.Properties
+                My.Settings(setting.Name) = My.Settings(setting.Name)
+            Next
         End Sub
 
     End Class
