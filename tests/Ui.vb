@@ -63,6 +63,17 @@ Public Module Ui
                End Sub)
     End Sub
 
+    ''' <summary>When a file dialog opens, type this full path as the file name and press Save/Open.</summary>
+    Public Sub ChooseFile(ByVal path As String)
+        Expect(Function(f) f.GetType().Name = "DialogForm",
+               Sub(f)
+                   Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+                   Dim dialog As Object = f.GetType().GetField("owner", flags).GetValue(f)
+                   DirectCast(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = path
+                   DirectCast(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button).PerformClick()
+               End Sub)
+    End Sub
+
     Public Sub Expect(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
         Expected.Enqueue(Tuple.Create(match, act))
     End Sub
