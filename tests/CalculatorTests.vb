@@ -1,17 +1,22 @@
 ''' <summary>Accuracy and measurement-range calculators, opened from the main window's Tool menu.</summary>
 Public Class CalculatorTests
 
-    Private Shared Sub WithAccuracy(ByVal body As Action(Of Form_Accur))
+    ''' <summary>Opens a calculator from the Tool menu, works in it, and leaves it with its EXIT button.</summary>
+    Private Shared Sub WithCalculator(Of T As Form)(ByVal menu As Func(Of Form_Main, ToolStripMenuItem), ByVal exitButton As Func(Of T, Button), ByVal body As Action(Of T))
         Program.Start(Sub(main)
-                          Ui.WhenShown(Of Form_Accur)(Sub(f)
-                                                          Try
-                                                              body(f)
-                                                          Finally
-                                                              f.Btn_Accur_Exit.PerformClick()
-                                                          End Try
-                                                      End Sub)
-                          main.CalcAccuracyToolStripMenuItem.PerformClick()
+                          Ui.WhenShown(Of T)(Sub(f)
+                                                 Try
+                                                     body(f)
+                                                 Finally
+                                                     exitButton(f).PerformClick()
+                                                 End Try
+                                             End Sub)
+                          menu(main).PerformClick()
                       End Sub)
+    End Sub
+
+    Private Shared Sub WithAccuracy(ByVal body As Action(Of Form_Accur))
+        WithCalculator(Function(m) m.CalcAccuracyToolStripMenuItem, Function(f) f.Btn_Accur_Exit, body)
     End Sub
 
     ''' <summary>Model and parameter first (they reset the others), then the rest; AUTO picks the range.</summary>
@@ -90,16 +95,7 @@ Public Class CalculatorTests
     End Sub
 
     Private Shared Sub WithRange(ByVal body As Action(Of Form_MeasRange))
-        Program.Start(Sub(main)
-                          Ui.WhenShown(Of Form_MeasRange)(Sub(f)
-                                                              Try
-                                                                  body(f)
-                                                              Finally
-                                                                  f.Btn_MR_Exit.PerformClick()
-                                                              End Try
-                                                          End Sub)
-                          main.CalcMeasureRangeToolStripMenuItem.PerformClick()
-                      End Sub)
+        WithCalculator(Function(m) m.CalcMeasureRangeToolStripMenuItem, Function(f) f.Btn_MR_Exit, body)
     End Sub
 
     Private Shared Function Calc(ByVal f As Form_MeasRange, ByVal model As Integer, ByVal dc As Integer, ByVal range As Integer, ByVal freq As String, ByVal level As String) As String()
