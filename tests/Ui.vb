@@ -48,9 +48,13 @@ Public Module Ui
         If Failure IsNot Nothing Then ExceptionDispatchInfo.Capture(Failure).Throw()
     End Sub
 
-    ''' <summary>When a visible form of type T opens (modal or not), act on it once.</summary>
+    ''' <summary>
+    ''' When a form of type T has been shown (modal or not), act on it once. Under Mono a form is
+    ''' visible while its Load still runs (and talks to the instrument), so this waits for Shown.
+    ''' </summary>
     Public Sub WhenShown(Of T As Form)(ByVal act As Action(Of T))
-        Expect(Function(f) TypeOf f Is T, Sub(f) act(DirectCast(f, T)))
+        Dim shown As FieldInfo = GetType(Form).GetField("shown_raised", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Expect(Function(f) TypeOf f Is T AndAlso CBool(shown.GetValue(f)), Sub(f) act(DirectCast(f, T)))
     End Sub
 
     ''' <summary>When a message box opens, record its text and press the button with this caption.</summary>
