@@ -19,6 +19,9 @@ Namespace My
                 Case Else
                     defaultlang = "en-US"
             End Select
+            ' Form_Main reads its resources while it is built, before its Load runs LanguageSet:
+            ' the chosen language must already be the UI culture then.
+            Threading.Thread.CurrentThread.CurrentUICulture = Globalization.CultureInfo.CreateSpecificCulture(If(My.Settings.Language = "AUTO", defaultlang, My.Settings.Language))
             ' Mono saves a setting that was never assigned during the run as an empty value, so
             ' each keeps its own value by being assigned it.
             For Each setting As Configuration.SettingsProperty In My.Settings.Properties
