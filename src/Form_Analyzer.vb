@@ -1715,9 +1715,8 @@ Public Class Form_Analyzer
     End Sub
 
     ''' <summary>
-    ''' Writes the values nearest the cursor to Trace output only. Series(n) is positional and
-    ''' follows the order the series were added in InitializeComponent, not the number in their
-    ''' names.
+    ''' Writes the values nearest the cursor to Trace output only. Series are taken by name:
+    ''' Series(n) by position would follow the Designer order (Series3 first), not the names.
     ''' </summary>
     Private Sub Chart1_CursorPositionChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataVisualization.Charting.CursorEventArgs) Handles Chart1.CursorPositionChanged
         Dim dp As DataPoint
@@ -1728,43 +1727,43 @@ Public Class Form_Analyzer
                 Case 6
                     ' SearchNearlyDataPoint can return Nothing, for example on an empty series, so
                     ' each result is checked.
-                    If Chart1.Series(0).Enabled Then
-                        dp = Functions.SearchNearlyDataPoint(Chart1.Series(0).Points, e.NewPosition)
+                    If Chart1.Series("Series1").Enabled Then
+                        dp = Functions.SearchNearlyDataPoint(Chart1.Series("Series1").Points, e.NewPosition)
                         If dp IsNot Nothing Then
                             Trace.WriteLine(paralabel_Ana_IM7580(para(0)) + " : " + StringExtensions.ValueToString(dp.YValues(0), "0.0000########") + GetParaUnitStr2(para(0)))
                         End If
                     End If
 
-                    If Chart1.Series(2).Enabled Then
-                        dp = Functions.SearchNearlyDataPoint(Chart1.Series(2).Points, e.NewPosition)
+                    If Chart1.Series("Series3").Enabled Then
+                        dp = Functions.SearchNearlyDataPoint(Chart1.Series("Series3").Points, e.NewPosition)
                         If dp IsNot Nothing Then
                             Trace.WriteLine(paralabel_Ana_IM7580(para(1)) + " : " + StringExtensions.ValueToString(dp.YValues(0), "0.0000########") + GetParaUnitStr2(para(1)))
                         End If
                     End If
 
-                    If Chart1.Series(1).Enabled Then
-                        dp = Functions.SearchNearlyDataPoint(Chart1.Series(1).Points, e.NewPosition)
+                    If Chart1.Series("Series2").Enabled Then
+                        dp = Functions.SearchNearlyDataPoint(Chart1.Series("Series2").Points, e.NewPosition)
                         If dp IsNot Nothing Then
                             Trace.WriteLine(paralabel_Ana_IM7580(para(2)) + " : " + StringExtensions.ValueToString(dp.YValues(0), "0.0000########") + GetParaUnitStr2(para(2)))
                         End If
                     End If
 
-                    If Chart1.Series(3).Enabled Then
-                        dp = Functions.SearchNearlyDataPoint(Chart1.Series(3).Points, e.NewPosition)
+                    If Chart1.Series("Series4").Enabled Then
+                        dp = Functions.SearchNearlyDataPoint(Chart1.Series("Series4").Points, e.NewPosition)
                         If dp IsNot Nothing Then
                             Trace.WriteLine(paralabel_Ana_IM7580(para(3)) + " : " + StringExtensions.ValueToString(dp.YValues(0), "0.0000########") + GetParaUnitStr2(para(3)))
                         End If
                     End If
                 Case Else
-                    If Chart1.Series(0).Enabled Then
-                        dp = Functions.SearchNearlyDataPoint(Chart1.Series(0).Points, e.NewPosition)
+                    If Chart1.Series("Series1").Enabled Then
+                        dp = Functions.SearchNearlyDataPoint(Chart1.Series("Series1").Points, e.NewPosition)
                         If dp IsNot Nothing Then
                             Trace.WriteLine(paralabel_All(para(0)) + " : " + StringExtensions.ValueToString(dp.YValues(0), "0.0000########") + GetParaUnitStr2(para(0)))
                         End If
                     End If
 
-                    If Chart1.Series(1).Enabled Then
-                        dp = Functions.SearchNearlyDataPoint(Chart1.Series(1).Points, e.NewPosition)
+                    If Chart1.Series("Series2").Enabled Then
+                        dp = Functions.SearchNearlyDataPoint(Chart1.Series("Series2").Points, e.NewPosition)
                         If dp IsNot Nothing Then
                             Trace.WriteLine(paralabel_All(para(2)) + " : " + StringExtensions.ValueToString(dp.YValues(0), "0.0000########") + GetParaUnitStr2(para(2)))
                         End If

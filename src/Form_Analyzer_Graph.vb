@@ -3,11 +3,14 @@ Public Class Form_Analyzer_Graph
         Me.Icon = My.Resources.LCR ' Set icon
 
         '--- Initialize --- '
+        ' Disabled while filling, so CanFocus is False in the handlers (Mono: True in Load).
+        Me.Enabled = False
         InitFrame()
         ' InitGraphSet sets every combo's SelectedIndex, which raises its change handler. During
         ' Load the form is not yet shown, so CanFocus is False and those handlers exit without
         ' writing back to the chart or redrawing.
         InitGraphSet()
+        Me.Enabled = True
 
     End Sub
     ' Initialize Frame

@@ -6,14 +6,22 @@ Public Class Form_Analyzer_Set
     ''' </summary>
     Dim SweepTabPageList As New List(Of TabPage)
 
+    ''' <summary>The sweep settings as the dialog opened. Choosing a source fills the global Sweep
+    ''' with that source's defaults; Cancel puts these back, so Sweep changes only through OK.</summary>
+    Dim SweepAtOpen As STRUCTURE_SWEEP
+
     ''' <summary>
     ''' InitForm must run before InitData. The lists are filled there, and InitData sets
     ''' SelectedIndex on those lists, which needs the items to exist.
     ''' </summary>
     Private Sub Form_Analyzer_Set_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = My.Resources.LCR
+        SweepAtOpen = Sweep
+        ' Disabled while filling, so CanFocus is False in the guarded handlers (Mono: True in Load).
+        Me.Enabled = False
         Call InitForm()
         Call InitData()
+        Me.Enabled = True
     End Sub
 
     Private Sub InitForm()
@@ -930,6 +938,7 @@ Public Class Form_Analyzer_Set
     ''' InitParameter, globals change only through the OK path.
     ''' </summary>
     Private Sub Btn_ANA_set_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_ANA_set_Cancel.Click
+        Sweep = SweepAtOpen
         Me.Close()
     End Sub
 
