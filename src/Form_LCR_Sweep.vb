@@ -198,10 +198,10 @@ Public Class Form_LCR_Sweep
     End Sub
 
     ''' <summary>
-    ''' Appending CrLf makes the last line end like the others. The text is split on CR, stray LF
-    ''' characters are stripped and blank entries are dropped. For example, "1", blank line, "2"
-    ''' gives the two points "1" and "2". Returns True only when at least one point remains. Entries
-    ''' are not checked as numbers here.
+    ''' Appending CrLf makes the last line end like the others. The text is split on CR and on LF
+    ''' (Enter in the box gives a bare LF under Mono) and blank entries are dropped. For example,
+    ''' "1", blank line, "2" gives the two points "1" and "2". Returns True only when at least one
+    ''' point remains. Entries are not checked as numbers here.
     ''' </summary>
     Private Function Setpoint() As Boolean
 
@@ -211,7 +211,7 @@ Public Class Form_LCR_Sweep
         Dim alPoints As New ArrayList
 
         str = Tbx_LCR_sweeppoint_list.Text & vbCrLf
-        points = str.Split(CChar(vbCr))
+        points = str.Split({CChar(vbCr), CChar(vbLf)})
 
         For cnt = 0 To points.Count - 1
 
