@@ -287,8 +287,8 @@ Module OutputData
                 '小数点設定がカンマの場合の変換
                 If (My.Settings.DecimalSymbol = 1) Then
                     outdata = outdata.Replace(".", ",")
-                    ' Restores the "No." label that the previous Replace altered.
-                    outdata = outdata.Replace("No,", "No.")
+                    ' Restores the "No." and "Serial NO." labels that the previous Replace altered.
+                    outdata = outdata.Replace("No,", "No.").Replace("NO,", "NO.")
                 End If
                 'データ出力
                 fp.Write(outdata)
