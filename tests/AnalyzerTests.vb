@@ -127,14 +127,17 @@ Public Class AnalyzerTests
             Dim views As New List(Of String)
             InAnalyzer(sim, Sub(f)
                                 Dim c As Chart = f.Chart1
-                                AddHandler c.GetToolTipText, Sub(s, e) tips.Add(e.Text)
                                 f.Btn_ANA_trig.PerformClick()
                                 ' Autoscale fixes the Y ranges, so a value's pixel can be worked out.
                                 f.Btn_ANA_scale.PerformClick()
                                 v = Reply(sim)
                                 ' Over the third point of Z (Series1), then a click there.
                                 Dim pt As Point = Pixel(c, "ChartArea1", c.ChartAreas("ChartArea1").AxisY, v(10) / 1000000, v(11))
+                                ' Only the tip asked for by this move (the real pointer on the display moves too).
+                                Dim tip As EventHandler(Of ToolTipEventArgs) = Sub(s, e) tips.Add(e.Text)
+                                AddHandler c.GetToolTipText, tip
                                 Mouse(c, "OnMouseMove", MouseButtons.None, pt)
+                                RemoveHandler c.GetToolTipText, tip
                                 System.Diagnostics.Trace.Listeners.Add(listener)
                                 Mouse(c, "OnMouseDown", MouseButtons.Left, pt)
                                 Mouse(c, "OnMouseUp", MouseButtons.Left, pt)
