@@ -271,35 +271,59 @@ Public Class MeasurementFileTests
     End Sub
 
     <Fact>
-    Public Sub StartWithoutPointsOrWithAnExcelTargetEndsInItsMessages()
-        Dim texts As New List(Of String), ready As New List(Of Boolean), triggers As Integer
+    Public Sub StartWithoutSweepPointsEndsInItsMessage()
+        Dim texts As New List(Of String), triggers As Integer
         Using sim As New SimulatedInstrument("IM3570")
-            OnLcrScreen(sim, "Yes", Sub(lcr)
-                                        ' Excel cannot be reached here: its error, then the abort message; the window is ready again.
-                                        Dim excel = Sub(f As Form, target As RadioButton)
-                                                        target.Checked = True
-                                                        Ui.Answer("OK", texts)
-                                                        Ui.Answer("OK", texts)
-                                                        Button(f, "Btn_LCR_measstart").PerformClick()
-                                                        Assert.True(Ui.AllAnswered, "A message the run should show did not appear.")
-                                                        ready.Add(Button(f, "Btn_LCR_measstart").Enabled AndAlso Not Button(f, "Btn_LCR_measstop").Enabled)
-                                                    End Sub
-                                        Open(Of Form_LCR_Sweep)(lcr.SweepMeasurementToolStripMenuItem,
-                                            Sub(f)
-                                                Ui.Answer("OK", texts)
-                                                f.Btn_LCR_measstart.PerformClick()
-                                                f.Tbx_LCR_sweeppoint_list.Text = "1000"
-                                                excel(f, f.Rbtn_LCR_excelnew)
-                                            End Sub)
-                                        Open(Of Form_LCR_Interval)(lcr.IntervalMeasurementToolStripMenuItem, Sub(f) excel(f, f.Rbtn_LCR_excel))
-                                        Open(Of Form_LCR_ReturnKey)(lcr.AcquirePressingEnterToolStripMenuItem, Sub(f) excel(f, f.Rbtn_LCR_excelnew))
-                                    End Sub)
+            OnLcrScreen(sim, "Yes", Sub(lcr) Open(Of Form_LCR_Sweep)(lcr.SweepMeasurementToolStripMenuItem,
+                Sub(f)
+                    Ui.Answer("OK", texts)
+                    f.Btn_LCR_measstart.PerformClick()
+                    Assert.True(f.Btn_LCR_measstart.Enabled AndAlso Not f.Btn_LCR_measstop.Enabled)
+                End Sub))
             triggers = sim.Received().Where(Function(m) m = "*TRG;").Count()
         End Using
-        Dim excelTexts() As String = {"Could not output to Excel.", "Measurement aborted."}
-        Assert.Equal({"No sweep points are set."}.Concat(excelTexts).Concat(excelTexts).Concat(excelTexts), texts)
-        Assert.Equal({True, True, True}, ready)
+        Assert.Equal({"No sweep points are set."}, texts)
         Assert.Equal(0, triggers)
+    End Sub
+
+    ''' <summary>The rows of the Excel stand-in's sheet file made since the last call, as Lines gives them.</summary>
+    Private Shared Function NewSheet(ByVal seen As HashSet(Of String)) As String()
+        Dim made() As String = Directory.GetFiles(Path.Combine(Path.GetTempPath(), "ExcelStandIn")).Where(Function(x) seen.Add(x)).ToArray()
+        Assert.Single(made)
+        Return Lines(made(0))
+    End Function
+
+    <Fact>
+    Public Sub ExcelTargetsFillASheetCellByCell()
+        Dim texts As New List(Of String), sweep() As String = Nothing, enter() As String = Nothing
+        Const Z2k As String = "76.63840E+00,-61.77669E+00"
+        Dim seen As New HashSet(Of String)(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "ExcelStandIn")).GetFiles().Select(Function(x) x.FullName))
+        Using sim As New SimulatedInstrument("IM3570")
+            OnLcrScreen(sim, "Yes", Sub(lcr)
+                                        Open(Of Form_LCR_Sweep)(lcr.SweepMeasurementToolStripMenuItem,
+                                            Sub(f)
+                                                f.Tbx_LCR_sweeppoint_list.Text = "1000" & vbLf & "2000"
+                                                f.Rbtn_LCR_excelnew.Checked = True
+                                                Ui.Answer("OK", texts)
+                                                f.Btn_LCR_measstart.PerformClick()
+                                                sweep = NewSheet(seen)
+                                            End Sub)
+                                        Open(Of Form_LCR_ReturnKey)(lcr.AcquirePressingEnterToolStripMenuItem,
+                                            Sub(f)
+                                                f.Rbtn_LCR_excel.Checked = True
+                                                f.Btn_LCR_measstart.PerformClick()
+                                                f.Btn_LCR_meas.PerformClick()
+                                                f.Btn_LCR_meas.PerformClick()
+                                                Ui.Answer("OK", texts)
+                                                f.Btn_LCR_measstop.PerformClick()
+                                                enter = NewSheet(seen)
+                                            End Sub)
+                                    End Sub)
+        End Using
+        Assert.Equal({"Frequency(Hz),AC Status,Z,PH", "1000,0," & Z1k, "2000,0," & Z2k}, sweep)
+        ' The sweep left the instrument at its last point.
+        Assert.Equal({"DATE,TIME,AC Status,Z,PH", "date,time,0," & Z2k, "date,time,0," & Z2k}, enter)
+        Assert.Equal({"Measurement finished.", "Measurement finished."}, texts)
     End Sub
 
 End Class
