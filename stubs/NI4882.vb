@@ -2,7 +2,8 @@
 ' cannot be had here. Only the members GPIB.vb calls. The "bus" is a TCP connection on this
 ' machine to the instrument stand-in (stubs/InstrumentSim), so GPIB traffic reaches it unchanged.
 ' Where it connects is a setting: the environment variables GPIB_STANDIN_HOST (default 127.0.0.1)
-' and GPIB_STANDIN_PORT (default 5025).
+' and GPIB_STANDIN_PORT (default 5025). As on the bus, a Device is made whether or not an instrument
+' listens; the connection is made at the first transfer, which reports a missing listener.
 Imports System.Net.Sockets
 Imports System.Text
 
@@ -13,8 +14,10 @@ Namespace Global.NationalInstruments.NI4882
 
         ''' <summary>I/O timeout of a read, as the driver's default of 10 s.</summary>
         Private Const IOTimeout As Integer = 10000
-        Private ReadOnly Client As TcpClient
-        Private ReadOnly Stream As NetworkStream
+        Private ReadOnly Board As Integer
+        Private ReadOnly Address As Byte
+        Private Client As TcpClient
+        Private Stream As NetworkStream
         Private ReadOnly Pending As New List(Of Byte)
 
         ''' <summary>Number of bytes moved by the last read.</summary>
@@ -22,19 +25,29 @@ Namespace Global.NationalInstruments.NI4882
 
         Public Sub New(ByVal boardNumber As Integer, ByVal primaryAddress As Byte, ByVal secondaryAddress As Byte)
             If primaryAddress > 30 Then Throw New ArgumentOutOfRangeException(NameOf(primaryAddress))
+            Board = boardNumber
+            Address = primaryAddress
+        End Sub
+
+        ''' <summary>Connects to the instrument stand-in at the first transfer.</summary>
+        Private Sub Connect()
+            If Stream IsNot Nothing Then Return
             Dim host As String = If(Environment.GetEnvironmentVariable("GPIB_STANDIN_HOST"), "127.0.0.1")
             Dim port As String = If(Environment.GetEnvironmentVariable("GPIB_STANDIN_PORT"), "5025")
             Client = New TcpClient With {.NoDelay = True}
             Try
                 Client.Connect(host, CInt(port))
             Catch ex As SocketException
-                Throw New InvalidOperationException("GPIB board " & boardNumber & ": no listener at primary address " & primaryAddress & ".", ex)
+                Client.Close()
+                Client = Nothing
+                Throw New InvalidOperationException("GPIB board " & Board & ": no listener at primary address " & Address & ".", ex)
             End Try
             Stream = Client.GetStream()
             Stream.ReadTimeout = IOTimeout
         End Sub
 
         Public Sub Write(ByVal data As String)
+            Connect()
             Dim bytes As Byte() = Encoding.ASCII.GetBytes(data)
             Stream.Write(bytes, 0, bytes.Length)
         End Sub
@@ -57,6 +70,7 @@ Namespace Global.NationalInstruments.NI4882
         Private Sub Fill()
             Dim buffer(4095) As Byte
             Dim n As Integer
+            Connect()
             Try
                 n = Stream.Read(buffer, 0, buffer.Length)
             Catch ex As IO.IOException
@@ -74,7 +88,7 @@ Namespace Global.NationalInstruments.NI4882
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
-            Client.Close()
+            If Client IsNot Nothing Then Client.Close()
         End Sub
     End Class
 
