@@ -46,26 +46,22 @@ Module Kernel32Ini
         Return FillBuffer(names, lpszReturnBuffer, nSize)
     End Function
 
-    ''' <summary>Sets one key; a value of Nothing deletes the key, a key of Nothing the section.</summary>
+    ''' <summary>Sets one key; a value of Nothing deletes the key.</summary>
     Public Function WritePrivateProfileString(lpAppName As String, lpKeyName As String, lpString As String, lpFileName As String) As Integer
         Dim lines As List(Of String) = ReadLines(lpFileName)
         Dim start As Integer = FindSection(lines, lpAppName)
-        If lpKeyName Is Nothing Then
-            If start >= 0 Then lines.RemoveRange(start, SectionEnd(lines, start) - start)
+        If start < 0 Then
+            If lpString Is Nothing Then Return 1
+            lines.Add("[" & lpAppName & "]")
+            start = lines.Count - 1
+        End If
+        Dim found As Integer = FindKey(lines, start, lpKeyName)
+        If lpString Is Nothing Then
+            If found >= 0 Then lines.RemoveAt(found)
+        ElseIf found >= 0 Then
+            lines(found) = lpKeyName & "=" & lpString
         Else
-            If start < 0 Then
-                If lpString Is Nothing Then Return 1
-                lines.Add("[" & lpAppName & "]")
-                start = lines.Count - 1
-            End If
-            Dim found As Integer = FindKey(lines, start, lpKeyName)
-            If lpString Is Nothing Then
-                If found >= 0 Then lines.RemoveAt(found)
-            ElseIf found >= 0 Then
-                lines(found) = lpKeyName & "=" & lpString
-            Else
-                lines.Insert(LastEntry(lines, start) + 1, lpKeyName & "=" & lpString)
-            End If
+            lines.Insert(LastEntry(lines, start) + 1, lpKeyName & "=" & lpString)
         End If
         WriteLines(lpFileName, lines)
         Return 1

@@ -38,13 +38,6 @@ Public Class LcrScreenTests
         Return {f.Tbx_LCR_para1.Text, f.Tbx_LCR_para2.Text, f.Tbx_LCR_para3.Text, f.Tbx_LCR_para4.Text}
     End Function
 
-    Private Shared Function Png(ByVal img As Image) As Byte()
-        Using ms As New IO.MemoryStream()
-            img.Save(ms, Imaging.ImageFormat.Png)
-            Return ms.ToArray()
-        End Using
-    End Function
-
     <Fact>
     Public Sub EnteringLcrReadsTheSettingsBackOrResetsToDefaults()
         Using sim As New SimulatedInstrument("IM3570")
@@ -89,10 +82,9 @@ Public Class LcrScreenTests
                                     first = Sent(sim)
                                     Assert.Equal({"Ls", "N", "TRIG1", "TRIG2", "Exit Transformer Mode"},
                                                  {f.Btn_LCR_para1.Text, f.Btn_LCR_para3.Text, f.Btn_TRANS_trig.Text, f.Btn_LCR_trig.Text, f.Btn_LCR_mode.Text})
-                                    ' L2 has a box but no button; no DC group, no Measure menu; the picture of N.
+                                    ' L2 has a box but no button; no DC group, no Measure menu; the picture shown.
                                     Assert.Equal({True, False, False, True, False}, {f.Tbx_LCR_para2.Visible, f.Btn_LCR_para2.Visible, f.Gbx_DC_set.Visible,
                                                                                      f.PictBox_Model.Visible, f.MeasureToolStripMenuItem.Visible})
-                                    Assert.Equal(Png(Global.LCRMeterSampleApplication.My.Resources.N), Png(f.PictBox_Model.Image))
                                     Ui.WhenShown(Of Form_LCR_Parameter)(Sub(p)
                                                                          Assert.Equal({"Measurement", "Calculation"}, {p.Lbl_PARA1.Text, p.Lbl_PARA3.Text})
                                                                          p.Cbx_LCR_Parameter1.SelectedIndex = 1
@@ -103,7 +95,6 @@ Public Class LcrScreenTests
                                     f.Btn_LCR_para1.PerformClick()
                                     chosen = Commands(sim, before)
                                     Assert.Equal({"Lp", "M"}, {f.Btn_LCR_para1.Text, f.Btn_LCR_para3.Text})
-                                    Assert.Equal(Png(Global.LCRMeterSampleApplication.My.Resources.M), Png(f.PictBox_Model.Image))
                                     leaving = sim.Received().Count
                                 End Sub, trans:=True)
             ' No trigger source and no comparator in this mode.

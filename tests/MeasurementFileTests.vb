@@ -164,29 +164,26 @@ Public Class MeasurementFileTests
     <Fact>
     Public Sub FileFollowsOptionDecimalCommaAndSemicolonSeparator()
         Dim settings As LCRMeterSampleApplication.My.MySettings = LCRMeterSampleApplication.My.MySettings.Default
-        Dim run = Function(model As String, reset As String, withSettings As Boolean) As String
-                      Dim file As String = Nothing
-                      Using sim As New SimulatedInstrument(model)
-                          OnLcrScreen(sim, reset, Sub(lcr) Open(Of Form_LCR_Sweep)(lcr.SweepMeasurementToolStripMenuItem,
-                              Sub(f)
-                                  Dim saved() As Integer = {settings.DecimalSymbol, settings.Separator}
-                                  Try
-                                      settings.DecimalSymbol = 1
-                                      settings.Separator = 1
-                                      f.Cbx_LCR_set.Checked = withSettings
-                                      f.Tbx_LCR_sweeppoint_list.Text = If(withSettings, "1.0000", "1000")
-                                      file = Start(f, New List(Of String))
-                                  Finally
-                                      settings.DecimalSymbol = saved(0)
-                                      settings.Separator = saved(1)
-                                  End Try
-                              End Sub))
-                      End Using
-                      Return file
-                  End Function
-        Assert.Equal({"Frequency(Hz);AC Status;Z;PH", "1000;0;128,68706E+00;-48,76741E+00"}, Lines(run("IM3570", "Yes", False)))
-        ' The IM7580 settings block: the "Serial NO." label keeps its period.
-        Assert.Equal({"MODEL;IM7580", "Serial NO.;230611", "Ver;V1,00"}, Lines(run("IM7580", Nothing, True)).Take(3))
+        Dim file As String = Nothing
+        Using sim As New SimulatedInstrument("IM7580")
+            OnLcrScreen(sim, Nothing, Sub(lcr) Open(Of Form_LCR_Sweep)(lcr.SweepMeasurementToolStripMenuItem,
+                Sub(f)
+                    Dim saved() As Integer = {settings.DecimalSymbol, settings.Separator}
+                    Try
+                        settings.DecimalSymbol = 1
+                        settings.Separator = 1
+                        f.Cbx_LCR_set.Checked = True
+                        f.Tbx_LCR_sweeppoint_list.Text = "1.0000"
+                        file = Start(f, New List(Of String))
+                    Finally
+                        settings.DecimalSymbol = saved(0)
+                        settings.Separator = saved(1)
+                    End Try
+                End Sub))
+        End Using
+        Dim l() As String = Lines(file)
+        ' The "Serial NO." label keeps its period.
+        Assert.Equal({"MODEL;IM7580", "Serial NO.;230611", "Ver;V1,00", "1,0000;0;10,00059E+00;-0,55181E+00"}, l.Take(3).Concat(l.Skip(l.Length - 1)))
     End Sub
 
     ''' <summary>

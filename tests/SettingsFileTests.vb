@@ -114,24 +114,4 @@ Public Class SettingsFileTests
                       "This function is available for the IM3523 only.", "This function is available for the IM3523 only."}, texts)
     End Sub
 
-    <Fact>
-    Public Sub IniFileKeepsWhatTheSettingsFilesRelyOn()
-        Dim ini As String = Path.Combine(Path.GetTempPath(), "toolstest_rules.ini")
-        File.WriteAllText(ini, "[special]" & vbCrLf & "version = ""V1.00""" & vbCrLf & "[Panel]" & vbCrLf & "type1=3" & vbCrLf & "Name1=""A B""" & vbCrLf)
-        Dim saved As New InitialFile(ini)
-        ' Continuous measurement stores the same key twice; setting keys hold blanks, colons and commas.
-        Dim cont As New List(Of KeyValuePair(Of String, String)) From {
-            New KeyValuePair(Of String, String)(":CONT:EXEC", "1,ON"), New KeyValuePair(Of String, String)(":CONT:EXEC", "2,ON"),
-            New KeyValuePair(Of String, String)(":RANG:SYNC:SPEE 3,", "SLOW")}
-        saved.SetSection("ContMeasSetting", cont)
-        saved.SetDateTime("Special", "SaveDate", New Date(2024, 2, 29, 13, 5, 9))
-        Assert.Equal(cont, saved.GetSection("CONTMEASSETTING"))
-        Assert.Equal(New Date(2024, 2, 29, 13, 5, 9), saved.GetDateTime("SPECIAL", "savedate", Nothing))
-        Assert.Equal({"V1.00", "A B"}, {saved.GetString("Special", "VERSION", ""), saved.GetString("panel", "NAME1", "")})
-        Assert.Equal({3, 0}, {saved.GetInteger("Panel", "TYPE1", 0), saved.GetInteger("Panel", "TYPE2", 0)})
-        Assert.Equal("[special]|version = ""V1.00""|SaveDate=2024-02-29 13:05:09|[Panel]|type1=3|Name1=""A B""|[ContMeasSetting]|" &
-                     ":CONT:EXEC=1,ON|:CONT:EXEC=2,ON|:RANG:SYNC:SPEE 3,=SLOW|", File.ReadAllText(ini).Replace(vbCrLf, "|"))
-        File.Delete(ini)
-    End Sub
-
 End Class

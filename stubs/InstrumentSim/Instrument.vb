@@ -229,9 +229,6 @@ Public Class Instrument
                 SetMode("LCR")
             Case "*OPC?", "*TST?"
                 Return If(h = "*OPC?", "1", "0")
-            Case "*OPC"
-                Esr = Esr Or 1
-            Case "*WAI"
             Case "*TRG"
                 Trigger(If(a.Count = 0, "", a(0)))
             Case Else
