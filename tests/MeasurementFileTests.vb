@@ -283,9 +283,12 @@ Public Class MeasurementFileTests
         Assert.Equal(0, triggers)
     End Sub
 
+    ''' <summary>Where the Excel stand-in saves its sheets.</summary>
+    Private Shared ReadOnly SheetFolder As String = Path.Combine(Path.GetTempPath(), "ExcelStandIn")
+
     ''' <summary>The rows of the Excel stand-in's sheet file made since the last call, as Lines gives them.</summary>
     Private Shared Function NewSheet(ByVal seen As HashSet(Of String)) As String()
-        Dim made() As String = Directory.GetFiles(Path.Combine(Path.GetTempPath(), "ExcelStandIn")).Where(Function(x) seen.Add(x)).ToArray()
+        Dim made() As String = Directory.GetFiles(SheetFolder).Where(Function(x) seen.Add(x)).ToArray()
         Assert.Single(made)
         Return Lines(made(0))
     End Function
@@ -294,7 +297,7 @@ Public Class MeasurementFileTests
     Public Sub ExcelTargetsFillASheetCellByCell()
         Dim texts As New List(Of String), sweep() As String = Nothing, enter() As String = Nothing
         Const Z2k As String = "76.63840E+00,-61.77669E+00"
-        Dim seen As New HashSet(Of String)(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "ExcelStandIn")).GetFiles().Select(Function(x) x.FullName))
+        Dim seen As New HashSet(Of String)(Directory.CreateDirectory(SheetFolder).GetFiles().Select(Function(x) x.FullName))
         Using sim As New SimulatedInstrument("IM3570")
             OnLcrScreen(sim, "Yes", Sub(lcr)
                                         Open(Of Form_LCR_Sweep)(lcr.SweepMeasurementToolStripMenuItem,
