@@ -1103,28 +1103,28 @@ Public Class Form_Analyzer
 
                     ' A disabled slot takes no field from the reply. Its value is set to 0
                     ' instead.
-                    If para(0) Then
+                    If para(0) AndAlso j < s_meas.Length Then
                         Variable.SweepMeas(i).para1 = StringExtensions.StringToDouble(s_meas(j), skip_flg)
                         j = j + 1
                     Else
                         Variable.SweepMeas(i).para1 = 0.0#
                     End If
 
-                    If para(1) Then
+                    If para(1) AndAlso j < s_meas.Length Then
                         Variable.SweepMeas(i).para2 = StringExtensions.StringToDouble(s_meas(j), skip_flg)
                         j = j + 1
                     Else
                         Variable.SweepMeas(i).para2 = 0.0#
                     End If
 
-                    If para(2) Then
+                    If para(2) AndAlso j < s_meas.Length Then
                         Variable.SweepMeas(i).para3 = StringExtensions.StringToDouble(s_meas(j), skip_flg)
                         j = j + 1
                     Else
                         Variable.SweepMeas(i).para3 = 0.0#
                     End If
 
-                    If para(3) Then
+                    If para(3) AndAlso j < s_meas.Length Then
                         Variable.SweepMeas(i).para4 = StringExtensions.StringToDouble(s_meas(j), skip_flg)
                         j = j + 1
                     Else
@@ -1134,14 +1134,14 @@ Public Class Form_Analyzer
                 Case Else
                     ' Other models read para(0) into para1 and para(2) into para2. para(1) and
                     ' para(3) are never read on these models.
-                    If para(0) Then
+                    If para(0) AndAlso j < s_meas.Length Then
                         Variable.SweepMeas(i).para1 = StringExtensions.StringToDouble(s_meas(j), skip_flg)
                         j = j + 1
                     Else
                         Variable.SweepMeas(i).para1 = 0.0#
                     End If
 
-                    If para(2) Then
+                    If para(2) AndAlso j < s_meas.Length Then
                         Variable.SweepMeas(i).para2 = StringExtensions.StringToDouble(s_meas(j), skip_flg)
                         j = j + 1
                     Else
