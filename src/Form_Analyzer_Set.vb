@@ -1053,7 +1053,7 @@ Public Class Form_Analyzer_Set
                 Tbx_ANA_DELAY.Enabled = False
             Case Else
                 Tbx_ANA_DELAY.Enabled = True
-                Call InitDelay()
+                Call InitPointDelay()
         End Select
 
     End Sub

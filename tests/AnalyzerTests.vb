@@ -71,6 +71,10 @@ Public Class AnalyzerTests
                                                                        shown.Add(SweepShown(s))
                                                                        s.Cbx_ANA_Source.SelectedItem = "V"
                                                                        shown.Add(SweepShown(s))
+                                                                       ' A trigger delay typed before turning the sweep pages is kept.
+                                                                       s.Tbx_ANA_TrigDelay.Text = "0.5"
+                                                                       s.Tab_ANA_sweeppoint.SelectedIndex = 1
+                                                                       s.Tab_ANA_sweeppoint.SelectedIndex = 0
                                                                        s.Tbx_ANA_point1_start.Text = "0.1"
                                                                        s.Tbx_ANA_point1_stop.Text = "0.9"
                                                                        s.Nbx_ANA_point1_num.Value = 9
@@ -82,7 +86,7 @@ Public Class AnalyzerTests
                             End Sub)
             Assert.Equal({"100.00 10000.00 11 LOG", "100.00 10000.00 11 LOG", "0.05 1.00 50 LINEAR"}, shown)
             Assert.Equal(0, sentOnCancel)
-            Assert.Equal({"V", "0.1,0.9,9,LINEAR", "2000"}, {":SWE:MAIN:SOUR?", ":LIST:STAR:STOP?", ":FREQ?"}.Select(AddressOf sim.Query))
+            Assert.Equal({"V", "0.1,0.9,9,LINEAR", "2000", "0.5"}, {":SWE:MAIN:SOUR?", ":LIST:STAR:STOP?", ":FREQ?", ":TRIG:DEL?"}.Select(AddressOf sim.Query))
         End Using
     End Sub
 
