@@ -82,6 +82,7 @@ Public Class Form_HardCopy
         'Connection check
         SerialPort.PortName = (Cbx_comport.Text.Substring(StIO + 1, EndIO - StIO - 1))
         SerialPort.ReadBufferSize = 65536
+        SerialPort.ReadTimeout = IO.Ports.SerialPort.InfiniteTimeout
 
         Dim Cmd As String
         Dim TermByte As Integer
@@ -93,137 +94,151 @@ Public Class Form_HardCopy
             GoTo COM_End1
         End Try
 
-        ' Discard stale bytes so that the terminator reply is the first thing read.
-        SerialPort.DiscardOutBuffer()
-        SerialPort.DiscardInBuffer()
+        Try
+            ' Discard stale bytes so that the terminator reply is the first thing read.
+            SerialPort.DiscardOutBuffer()
+            SerialPort.DiscardInBuffer()
 
-        'Terminator check
-        Cmd = ":TRANsmit:TERMinator?"
-        SerialPort.Write(Cmd + vbCrLf)
-        Dim InByte As Byte = CByte(SerialPort.ReadByte)
-        Dim InByte2 As Byte = CByte(SerialPort.ReadByte)
-        ' A reply of "0" means lines end in CR+LF, so one more byte must be consumed than for a
-        ' CR-only reply.
-        If Convert.ToChar(InByte) = "0" Then
-            Dim InByte3 As Byte = CByte(SerialPort.ReadByte)
-            TermByte = 2
-        Else
-            TermByte = 1
-        End If
-
-        'Get the *IDN? response (COM)
-        Cmd = "*IDN?"
-        SerialPort.Write(Cmd + vbCrLf)
-        For i = 1 To Model_IM3523.Length
-            Data_ReadByte(0) = SerialPort.ReadByte
-            IdnStr += Convert.ToChar(Data_ReadByte(0))
-        Next
-
-        If Not ((IdnStr = Model_IM3523) Or (IdnStr = Model_IM3533) Or (IdnStr = Model_IM3536) Or (IdnStr = Model_IM3570) Or (IdnStr = Model_IM3590) Or (IdnStr = Model_IM7580)) Then
-            MsgBox(My.Resources.ConnectModel)
-            SerialPort.Close()
-            GoTo COM_End1
-        End If
-
-        ' Drain the rest of the identification reply up to the terminator so the next response
-        ' starts clean.
-        Do
-            Data_ReadByte(0) = SerialPort.ReadByte
-        Loop Until (TermByte = 2 And Convert.ToChar(Data_ReadByte(0)) = vbLf) Or
-                   (TermByte = 1 And Convert.ToChar(Data_ReadByte(0)) = vbCr)
-
-        SaveFileDialog_HC.Filter = "BMP (*.bmp)|*.bmp"
-        SaveFileDialog_HC.Title = My.Resources.Saveas
-        SaveFileDialog_HC.FileName = ValidFileName(Tbx_filename.Text)
-        SaveFileDialog_HC.InitialDirectory = Functions.GetAppPath()
-        If SaveFileDialog_HC.ShowDialog() = Windows.Forms.DialogResult.OK Then
-
-            Me.Refresh()
-            Me.Cursor = Cursors.WaitCursor
-
-            ' Tab 0 offers negative or positive images and accepts only the IM3523. Tab 1 offers
-            ' colour or monochrome and accepts every other listed model.
-            If TabControl1.SelectedIndex = 0 Then
-                If (IdnStr = Model_IM3533) Or (IdnStr = Model_IM3536) Or (IdnStr = Model_IM3590) Or (IdnStr = Model_IM3570) Or (IdnStr = Model_IM7580) Then
-                    MsgBox(My.Resources.ConnectModel)
-                    SerialPort.Close()
-                    GoTo COM_End1
-                End If
-
-                If Rbtn_nega.Checked = True Then
-                    Cmd = ":HCOPy:DATA? negative"
-                ElseIf Rbtn_posi.Checked = True Then
-                    Cmd = ":HCOPy:DATA? positive"
-                End If
-
-            ElseIf TabControl1.SelectedIndex = 1 Then
-                If IdnStr = Model_IM3523 Then
-                    MsgBox(My.Resources.ConnectModel)
-                    SerialPort.Close()
-                    GoTo COM_End1
-                End If
-
-                If Rbtn_color.Checked = True Then
-                    Cmd = ":HCOPy:DATA? color"
-                ElseIf Rbtn_mono.Checked = True Then
-                    Cmd = ":HCOPy:DATA? monochrome"
-                End If
-
+            'Terminator check
+            Cmd = ":TRANsmit:TERMinator?"
+            SerialPort.Write(Cmd + vbCrLf)
+            Dim InByte As Byte = CByte(SerialPort.ReadByte)
+            Dim InByte2 As Byte = CByte(SerialPort.ReadByte)
+            ' A reply of "0" means lines end in CR+LF, so one more byte must be consumed than for a
+            ' CR-only reply.
+            If Convert.ToChar(InByte) = "0" Then
+                Dim InByte3 As Byte = CByte(SerialPort.ReadByte)
+                TermByte = 2
+            Else
+                TermByte = 1
             End If
 
+            'Get the *IDN? response (COM)
+            Cmd = "*IDN?"
             SerialPort.Write(Cmd + vbCrLf)
-
-            Dim Byte_count As Integer = 0
-            Dim Byte_num As String = ""
-
-            ' The first byte of the reply is skipped. The second is a single digit giving how many
-            ' length digits follow.
-            Data_ReadByte(0) = SerialPort.ReadByte
-            Data_ReadByte(0) = SerialPort.ReadByte
-            Dim UpNum = Val(Convert.ToChar(Data_ReadByte(0)))
-
-            For i = 1 To UpNum
+            For i = 1 To Model_IM3523.Length
                 Data_ReadByte(0) = SerialPort.ReadByte
-                Byte_num += Convert.ToChar(Data_ReadByte(0))
+                IdnStr += Convert.ToChar(Data_ReadByte(0))
             Next
 
-            ' The total to read is the announced image length plus the terminator bytes that
-            ' follow it. For example, with header "#6123456" and CR+LF, 123456 + 2 = 123458 bytes.
-            FY_count = StringToInteger(Byte_num, ConvOk) + TermByte
+            If Not ((IdnStr = Model_IM3523) Or (IdnStr = Model_IM3533) Or (IdnStr = Model_IM3536) Or (IdnStr = Model_IM3570) Or (IdnStr = Model_IM3590) Or (IdnStr = Model_IM7580)) Then
+                MsgBox(My.Resources.ConnectModel)
+                SerialPort.Close()
+                GoTo COM_End1
+            End If
 
-            ' Progress runs from zero to FY_count, the same figure the read loop counts toward.
-            Pgb.Maximum = FY_count
-            Pgb.Value = 0
-
+            ' Drain the rest of the identification reply up to the terminator so the next response
+            ' starts clean.
             Do
-                If SerialPort.BytesToRead > 0 Then
-                    ' The bulk read starts again at index 0, overwriting the single header bytes
-                    ' stored there.
-                    ReadByte = SerialPort.Read(Data_ReadByte, Byte_count, 1000)
-                    Byte_count += ReadByte
+                Data_ReadByte(0) = SerialPort.ReadByte
+            Loop Until (TermByte = 2 And Convert.ToChar(Data_ReadByte(0)) = vbLf) Or
+                       (TermByte = 1 And Convert.ToChar(Data_ReadByte(0)) = vbCr)
+
+            SaveFileDialog_HC.Filter = "BMP (*.bmp)|*.bmp"
+            SaveFileDialog_HC.Title = My.Resources.Saveas
+            SaveFileDialog_HC.FileName = ValidFileName(Tbx_filename.Text)
+            SaveFileDialog_HC.InitialDirectory = Functions.GetAppPath()
+            If SaveFileDialog_HC.ShowDialog() = Windows.Forms.DialogResult.OK Then
+
+                Me.Refresh()
+                Me.Cursor = Cursors.WaitCursor
+
+                ' Tab 0 offers negative or positive images and accepts only the IM3523. Tab 1 offers
+                ' colour or monochrome and accepts every other listed model.
+                If TabControl1.SelectedIndex = 0 Then
+                    If (IdnStr = Model_IM3533) Or (IdnStr = Model_IM3536) Or (IdnStr = Model_IM3590) Or (IdnStr = Model_IM3570) Or (IdnStr = Model_IM7580) Then
+                        MsgBox(My.Resources.ConnectModel)
+                        SerialPort.Close()
+                        GoTo COM_End1
+                    End If
+
+                    If Rbtn_nega.Checked = True Then
+                        Cmd = ":HCOPy:DATA? negative"
+                    ElseIf Rbtn_posi.Checked = True Then
+                        Cmd = ":HCOPy:DATA? positive"
+                    End If
+
+                ElseIf TabControl1.SelectedIndex = 1 Then
+                    If IdnStr = Model_IM3523 Then
+                        MsgBox(My.Resources.ConnectModel)
+                        SerialPort.Close()
+                        GoTo COM_End1
+                    End If
+
+                    If Rbtn_color.Checked = True Then
+                        Cmd = ":HCOPy:DATA? color"
+                    ElseIf Rbtn_mono.Checked = True Then
+                        Cmd = ":HCOPy:DATA? monochrome"
+                    End If
+
                 End If
 
-                Pgb.Value = Byte_count
-            Loop Until Byte_count = FY_count
+                SerialPort.Write(Cmd + vbCrLf)
 
-            Dim fs As FileStream
-            fs = New FileStream(SaveFileDialog_HC.FileName, FileMode.Create, FileAccess.Write)
-            Try
-                ' Only the image bytes are saved. The trailing terminator bytes counted in
-                ' FY_count are left out of the file.
-                fs.Write(Data_ReadByte, 0, (FY_count - TermByte))
-            Catch ex As Exception
-                MsgBox(My.Resources.ErrFileWrite)
-            End Try
+                Dim Byte_count As Integer = 0
+                Dim Byte_num As String = ""
 
-            fs.Close()
+                ' The first byte of the reply is skipped. The second is a single digit giving how many
+                ' length digits follow.
+                Data_ReadByte(0) = SerialPort.ReadByte
+                Data_ReadByte(0) = SerialPort.ReadByte
+                Dim UpNum = Val(Convert.ToChar(Data_ReadByte(0)))
 
-            MsgBox(My.Resources.GetPicture)
+                For i = 1 To UpNum
+                    Data_ReadByte(0) = SerialPort.ReadByte
+                    Byte_num += Convert.ToChar(Data_ReadByte(0))
+                Next
 
-            Pgb.Value = 0
-        End If
+                ' The total to read is the announced image length plus the terminator bytes that
+                ' follow it. For example, with header "#6123456" and CR+LF, 123456 + 2 = 123458 bytes.
+                FY_count = StringToInteger(Byte_num, ConvOk) + TermByte
 
-        SerialPort.Close()
+                ' Progress runs from zero to FY_count, the same figure the read loop counts toward.
+                Pgb.Maximum = FY_count
+                Pgb.Value = 0
+                ' Once the image is flowing, a pause of TimeoutDefault ms means the data stopped.
+                SerialPort.ReadTimeout = TimeoutDefault
+
+                Do
+                    If SerialPort.BytesToRead > 0 Then
+                        ' The bulk read starts again at index 0, overwriting the single header bytes
+                        ' stored there.
+                        ReadByte = SerialPort.Read(Data_ReadByte, Byte_count, 1000)
+                        Byte_count += ReadByte
+                    Else
+                        Data_ReadByte(Byte_count) = CByte(SerialPort.ReadByte)
+                        Byte_count += 1
+                    End If
+
+                    Pgb.Value = Byte_count
+                Loop Until Byte_count = FY_count
+
+                Dim fs As FileStream
+                fs = New FileStream(SaveFileDialog_HC.FileName, FileMode.Create, FileAccess.Write)
+                Try
+                    ' Only the image bytes are saved. The trailing terminator bytes counted in
+                    ' FY_count are left out of the file.
+                    fs.Write(Data_ReadByte, 0, (FY_count - TermByte))
+                Catch ex As Exception
+                    MsgBox(My.Resources.ErrFileWrite)
+                    fs.Close()
+                    File.Delete(SaveFileDialog_HC.FileName)
+                    SerialPort.Close()
+                    GoTo COM_End1
+                End Try
+
+                fs.Close()
+
+                MsgBox(My.Resources.GetPicture)
+
+                Pgb.Value = 0
+            End If
+
+            SerialPort.Close()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            SerialPort.Close()
+        End Try
 
 ' Every exit path, including errors, re-enables the controls and restores the saved cursor.
 COM_End1:
