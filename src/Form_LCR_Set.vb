@@ -1475,6 +1475,15 @@ Public Class Form_LCR_Set
         '   InitTemp
         '----------------------------------------------------------------------------
         Cbx_LCR_TEMP_dc.SelectedIndex = Variable.temp_dc
+
+        Select Case Cbx_LCR_TEMP_dc.SelectedIndex
+            Case 0
+                Tbx_LCR_BASE_dc.Enabled = False
+                Tbx_LCR_COEF_dc.Enabled = False
+            Case 1
+                Tbx_LCR_BASE_dc.Enabled = True
+                Tbx_LCR_COEF_dc.Enabled = True
+        End Select
     End Sub
 
     Private Sub Cbx_LCR_TEMP_dc_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbx_LCR_TEMP_dc.SelectedIndexChanged
