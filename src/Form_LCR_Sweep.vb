@@ -330,6 +330,12 @@ Public Class Form_LCR_Sweep
         'Perform sweep
         For cnt = 0 To points.Count - 1
 
+            StringToDouble(points(cnt), flag_conv)
+            If flag_conv = False Then
+                flag_bit = False
+                Exit For
+            End If
+
             Select Case Variable.Model
                 Case Is = 6
                     If Rbtn_LCR_Freq.Checked = True Then
@@ -390,14 +396,20 @@ Public Class Form_LCR_Sweep
             WriteData("*TRG;")
 
             'Read A,B,Z,Y,X,TH,RS,LS,CS,RP,LP,CP,D,Q,G,DCR,Vdc,Idc,Ante1,2
-            WriteReadData(":MEAS?", str, 999999999, True)
+            If WriteReadData(":MEAS?", str, 999999999, True) = False Then
+                flag_bit = False
+                Exit For
+            End If
             strresult &= str
 
             ' Monitor values go at the end of the line. OutputHeader adds two matching columns for
             ' model 6 and four for other models, so both places must change together.
             If Cbx_LCR_moni.Checked = True Then
                 'Read Vmoni,Imoni,Vmonidc,Imonidc
-                WriteReadData(":MONI?", str, 5000, True)
+                If WriteReadData(":MONI?", str, 5000, True) = False Then
+                    flag_bit = False
+                    Exit For
+                End If
                 strresult &= "," & str
             End If
 

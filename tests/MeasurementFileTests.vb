@@ -230,7 +230,8 @@ Public Class MeasurementFileTests
 
     <Fact>
     Public Sub IM7580SweepsFrequencyInMHzAndPowerVoltageCurrentInDBmMilliVoltMilliAmpere()
-        Dim firsts As New List(Of String), labels() As String = Nothing, sets As List(Of String)
+        Dim firsts As New List(Of String), labels() As String = Nothing, sets As List(Of String) = Nothing
+        Dim texts As New List(Of String), aborted() As String = Nothing
         Using sim As New SimulatedInstrument("IM7580")
             OnLcrScreen(sim, Nothing, Sub(lcr) Open(Of Form_LCR_Sweep)(lcr.SweepMeasurementToolStripMenuItem,
                 Sub(f)
@@ -241,11 +242,17 @@ Public Class MeasurementFileTests
                         Dim l() As String = Lines(Start(f, New List(Of String)))
                         firsts.Add(l(0).Split(","c)(0) & " " & l(1).Split(","c)(0))
                     Next
+                    sets = sim.Received().Where(Function(m) (m.StartsWith(":FREQ ") OrElse m.StartsWith(":LEV")) AndAlso Not m.EndsWith("?")).ToList()
+                    ' A point that is not a number ends the sweep there: no line is written for it.
+                    f.Rbtn_LCR_P.Checked = True
+                    f.Tbx_LCR_sweeppoint_list.Text = "-3.0" & vbLf & "x"
+                    aborted = Lines(Start(f, texts)).Select(Function(l) l.Split(","c)(0)).ToArray()
                 End Sub))
-            sets = sim.Received().Where(Function(m) (m.StartsWith(":FREQ ") OrElse m.StartsWith(":LEV")) AndAlso Not m.EndsWith("?")).ToList()
         End Using
         Assert.Equal({"FREQ (MHz)", "V (mV)", "True True False False"}, labels)
         Assert.Equal({"Frequency(MHz) 10", "Power(dBm) -3.0", "Voltage(mV) 500", "Current(mA) 5.00"}, firsts)
+        Assert.Equal({"Power(dBm)", "-3.0"}, aborted)
+        Assert.Equal({"Measurement aborted."}, texts)
         Assert.Equal({":FREQ 10000000", ":LEV:POW -3.0", ":LEV V", ":LEV:VOLT 0.5000", ":LEV I", ":LEV:CURR 0.005000"}, sets)
     End Sub
 
