@@ -137,16 +137,16 @@ Public Class Form_LoadSetting
                 End If
                 If savetype(cnt) = 1 Then
                     '共通設定＋補正測定設定の場合
-                    LoadSetting(CommonSettingData(cnt))
-                    LoadSetting(AdjustSettingData(cnt))
+                    foundres = LoadSetting(CommonSettingData(cnt)) And foundres
+                    foundres = LoadSetting(AdjustSettingData(cnt)) And foundres
 
                 ElseIf savetype(cnt) = 2 Then
                     '共通設定のみの場合
-                    LoadSetting(CommonSettingData(cnt))
+                    foundres = LoadSetting(CommonSettingData(cnt)) And foundres
 
                 ElseIf savetype(cnt) = 3 Then
                     'AdjustSetting設定
-                    LoadSetting(AdjustSettingData(cnt))
+                    foundres = LoadSetting(AdjustSettingData(cnt)) And foundres
 
                 End If
                 ' The type is set before the SAVE, then PRESet resets the current settings so one
@@ -173,21 +173,21 @@ Public Class Form_LoadSetting
 
             '設定ファイルの最終の読み込み
             'コンティニュアス設定（-------LCR-------)
-            LoadSetting(ContMeasSettingData)
+            foundres = LoadSetting(ContMeasSettingData) And foundres
 
             'パネル０書き込み処理
             InterfaceLib.WriteData(":MODE LCR")
             ' Panel 0 is written last, after the loop's PRESet calls and in LCR mode, so it is
             ' what remains as the current setting.
-            LoadSetting(CommonSettingData(0))
-            LoadSetting(AdjustSettingData(0))
-            LoadSetting(SubSettingData)
+            foundres = LoadSetting(CommonSettingData(0)) And foundres
+            foundres = LoadSetting(AdjustSettingData(0)) And foundres
+            foundres = LoadSetting(SubSettingData) And foundres
             'キーロック情報を後で呼ぶように設定
             KeyLockData.Add(New KeyValuePair(Of String, String)(":KEYLock:PASScode", Tb_passcode.Text.Trim))
             If keylock <> "OFF" And keylock <> "" Then
                 KeyLockData.Add(New KeyValuePair(Of String, String)(":KEYLock", keylock))
             End If
-            LoadSetting(KeyLockData)
+            foundres = LoadSetting(KeyLockData) And foundres
 
             If foundres Then
                 MessageBox.Show(My.Resources.MessageLoadSetting, Me.GetType.Assembly.GetName.Name, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -200,6 +200,7 @@ Public Class Form_LoadSetting
             Cursor = cursor_hold
 
         End If
+        OpenDialog.Dispose()
 
     End Sub
 
