@@ -190,13 +190,13 @@ Public Class Form_SaveSetting
                 WriteReadData(":KEYLock?", keylock, 5000, True)
 
                 'Panel0
-                SettingSave(0)
+                If Not SettingSave(0) Then retsave = False
 
                 ' Panel 0 is read before this point because each :LOAD in SavePanelData replaces
                 ' the current setup. The lists for panel 0 are sent back afterwards to restore it.
                 If Cb_savepanelsavedata.Checked Then
 
-                    SavePanelData()
+                    If Not SavePanelData() Then retsave = False
 
                     'CONT
                     WriteData(":MODE CONT")
@@ -217,17 +217,17 @@ Public Class Form_SaveSetting
                     Next
 
                     'LoadSetting(CONT)
-                    LoadSetting(ContMeasSettingData)
+                    If Not LoadSetting(ContMeasSettingData) Then retsave = False
 
                     'LCR
                     WriteData(":MODE LCR")
 
                     'LoadSetting(LCR)
-                    LoadSetting(CommonSettingData(0))
+                    If Not LoadSetting(CommonSettingData(0)) Then retsave = False
                     ' The restore order is common setup, then adjustment, then sub setup, all in
                     ' LCR mode.
-                    LoadSetting(AdjustSettingData(0))
-                    LoadSetting(SubSettingData)
+                    If Not LoadSetting(AdjustSettingData(0)) Then retsave = False
+                    If Not LoadSetting(SubSettingData) Then retsave = False
 
                 End If
 
@@ -271,8 +271,8 @@ Public Class Form_SaveSetting
 
             End If
 
-            ' retsave only turns false when BeforeCheck rejects the selection. The SettingSave
-            ' results are not used here.
+            ' retsave turns false when BeforeCheck rejects the selection or when reading or
+            ' restoring the settings fails.
             If retsave = True Then
                 MessageBox.Show(My.Resources.MessageSaveSetting, Me.GetType.Assembly.GetName.Name, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             End If
@@ -349,7 +349,10 @@ Public Class Form_SaveSetting
 
         WriteReadData("*IDN?", resp, 5000, True)
         ' Takes 5 characters starting at index 23 of the *IDN? reply. A reply shorter than 28
-        ' characters throws.
+        ' characters stops the save.
+        If resp Is Nothing OrElse resp.Length < 28 Then
+            Return False
+        End If
         version = resp.Substring(23, 5)
 
         Return True
