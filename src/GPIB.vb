@@ -26,6 +26,10 @@ Module GPIB
             ' Uses board 0, the primary address from gpibid, and secondary address 0. A gpibid
             ' that is not a number from 0 to 255 makes CByte throw, and that error ends up in the
             ' message box.
+            If GpibDevice IsNot Nothing Then
+                GpibDevice.Dispose()
+                GpibDevice = Nothing
+            End If
             GpibDevice = New Device(BdIndex, CByte(gpibid), CByte(PadId))
 
             bRetValue = True
@@ -121,8 +125,8 @@ Module GPIB
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GPIBPort_ReceiveData(ByRef RecvData() As Byte, ByVal RecvLength As Integer) As Boolean
-        ' The caller must allocate RecvData with room for RecvLength bytes. Only LastCount bytes
-        ' from the device are copied into it.
+        ' The caller must allocate RecvData with room for RecvLength bytes. Reads repeat until
+        ' RecvLength bytes from the device have been copied into it.
         Dim mydata(RecvLength - 1) As Byte
         Dim butTotalCount As Integer = RecvLength
         Dim ReceiveCount As Integer = 0
@@ -131,12 +135,12 @@ Module GPIB
 
         Try
             Do
-                mydata = GpibDevice.ReadByteArray(RecvLength)
+                mydata = GpibDevice.ReadByteArray(butTotalCount)
                 For i = 0 To GpibDevice.LastCount - 1
                     RecvData(ReceiveCount + i) = mydata(i)
                 Next
-                ReceiveCount = ReceiveCount + butTotalCount
-                butTotalCount = butTotalCount - butTotalCount
+                ReceiveCount = ReceiveCount + GpibDevice.LastCount
+                butTotalCount = butTotalCount - GpibDevice.LastCount
             Loop Until ReceiveCount = RecvLength
 
         Catch ex As Exception
