@@ -20,6 +20,7 @@ Module LAN
     ''' <remarks></remarks>
     Public Function LANPort_Open(ByVal ip As String, ByVal port As String) As Boolean
         Dim bRetValue As Boolean = False
+        If objTcpClient IsNot Nothing Then objTcpClient.Close()
         objTcpClient = New Net.Sockets.TcpClient
 
         Dim TargetAddress As New System.Net.IPAddress(0L)
@@ -33,6 +34,7 @@ Module LAN
             bRetValue = Integer.TryParse(port, portno)
             If (bRetValue) Then
                 Try
+                    objTcpClient.Close()
                     objTcpClient = New Net.Sockets.TcpClient
                     ' SendTimeout is in milliseconds (1 s). No ReceiveTimeout is set, so blocking
                     ' reads wait for data or disconnection.
@@ -122,7 +124,7 @@ Module LAN
             If (objTcpClient.GetStream().DataAvailable) Then
                 Dim readLength As Integer = objTcpClient.GetStream().Read(buf, 0, buf.Length)
 
-                rcvdata = System.Text.Encoding.Default.GetString(buf).Substring(0, readLength)
+                rcvdata = System.Text.Encoding.Default.GetString(buf, 0, readLength)
             End If
 
             bRetValue = True
