@@ -210,7 +210,7 @@ Module OutputData
                             End If
                             Continue Do
                         End If
-                        Exit Do
+                        Throw
                     End Try
                 Loop
             Next
