@@ -294,12 +294,12 @@ Module StringExtensions
     ''' Convert DateTime type Value to String type Value.
     ''' </summary>
     ''' <param name="DateTimeValue">DateTime Value</param>
-    ''' <param name="Format">Format String ("0" By Default)</param>
+    ''' <param name="Format">Format String ("G" By Default)</param>
     ''' <returns>String Type Value</returns>
     ''' <remarks></remarks>
     <Runtime.CompilerServices.Extension()> _
     Public Function ValueToString(ByVal DateTimeValue As Date,
-                                  Optional ByVal Format As String = "0") As String
+                                  Optional ByVal Format As String = "G") As String
         Return (DateTimeValue.ToString(Format, CultureInfo.InvariantCulture))
     End Function
 
