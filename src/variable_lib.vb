@@ -3400,7 +3400,7 @@ Module Variable_lib
             str2 = str.Split(","c)
             If Model = modelpar.IM7580 Then
                 Sweep_IM7580(Sweep.main_source).sweep1_start = StringExtensions.StringToDouble(str2(0), err)
-                Sweep_IM7580(Sweep.main_source).sweep1_stop = StringExtensions.StringToSingle(str2(1), err)
+                Sweep_IM7580(Sweep.main_source).sweep1_stop = StringExtensions.StringToDouble(str2(1), err)
                 Sweep_IM7580(Sweep.main_source).sweep_num = StringExtensions.StringToInteger(str2(2), err)
 
                 InterfaceLib.WriteReadData(":GRAP:SCAL?", str, 5000, True)
