@@ -120,14 +120,18 @@ Public Class Form_LCR_Interval
         dataout = Date.Now.ToString("yyyy-MM-dd,HH:mm:ss,")
 
         WriteData("*TRG;")
-        WriteReadData(":MEAS?", strread, 999999999, True)
+        If WriteReadData(":MEAS?", strread, 999999999, True) = False Then
+            Return False
+        End If
         dataout += strread
 
         ' Model 7 has no monitor query or monitor columns, matching the checkbox disabled in
         ' InitPara.
         If Variable.Model <> 7 Then
             If Cbx_LCR_moni.Checked Then
-                WriteReadData(":MONI?", strread, 5000, True)
+                If WriteReadData(":MONI?", strread, 5000, True) = False Then
+                    Return False
+                End If
                 dataout += "," + strread
             End If
         End If
