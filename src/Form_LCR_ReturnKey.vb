@@ -90,13 +90,17 @@ Public Class Form_LCR_ReturnKey
             ' no trigger is sent.
             InterfaceLib.WriteData("*TRG;")
         End If
-        InterfaceLib.WriteReadData(":MEAS?", str_moni, 999999999, True)
+        If InterfaceLib.WriteReadData(":MEAS?", str_moni, 999999999, True) = False Then
+            Exit Sub
+        End If
         str_temp += str_moni
         ' Monitor columns are added under the same conditions as in OutputHeader, so each row
         ' keeps the header's column count.
         If Variable.Model <> 7 Then
             If Cbx_LCR_moni.Checked Then
-                InterfaceLib.WriteReadData(":MONI?", str_moni, 5000, True)
+                If InterfaceLib.WriteReadData(":MONI?", str_moni, 5000, True) = False Then
+                    Exit Sub
+                End If
                 str_temp = str_temp + "," + str_moni
             End If
         End If
