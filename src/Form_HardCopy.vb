@@ -257,7 +257,7 @@ COM_End1:
         Dim count As Integer = 0
         Call EnumUSBDevices(portList)
 
-        Dim portSort = portList.OrderBy(Function(_x_) _x_.Value).ToList
+        Dim portSort = portList.OrderBy(Function(entry) entry.Value).ToList
 
         ' With no ports found, fetching is disabled because there is nothing to connect to.
         If portSort.Count = 0 Then

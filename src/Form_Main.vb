@@ -392,8 +392,8 @@ Public Class Form_Main
 
         ' Serial ports are sorted by key and USB devices by display name, so the list order stays
         ' stable.
-        PortList = (From _x_ In StandardPortList Order By _x_.Key).ToList
-        USBDevicesList2 = (From _x_ In USBDevicesList Order By _x_.Value).ToList
+        PortList = (From entry In StandardPortList Order By entry.Key).ToList
+        USBDevicesList2 = (From entry In USBDevicesList Order By entry.Value).ToList
 
         If PortList.Count = 0 Then
             Rbtn_RS.Enabled = False
