@@ -73,12 +73,12 @@ Public Class Form_Comm
         ' Check whether the received command included "?". When received query command (e.g.: *IDN?), Write command and check the response.
         If RegEx.IsMatch(strCommand) = True Then
             ' "?" query command (e.g.: *IDN?) case.
-            Dim timeout As Long = 5000  ' Set the command timeout to 5000ms.
+            Dim timeout As Long = TimeoutDefault  ' Set the command timeout to 5000ms.
             ' The match is case-insensitive but exact, so ":meas?" gets the long timeout while a
             ' compound string such as ":MEAS?;*IDN?" keeps 5000 ms.
             If (String.Compare(strCommand, ":MEASURE?", True) = 0) Or (String.Compare(strCommand, ":MEAS?", True) = 0) Or (String.Compare(strCommand, "*TST?", True) = 0) Then
                 ' These commands take 3 minutes to complete a measurement. Thus, the timeout is set to 180 seconds.
-                timeout = 180000
+                timeout = TimeoutLonger
             End If
             ' Display the response message.
             InterfaceLib.WriteReadData(strCommand, strResp, timeout, True)

@@ -43,7 +43,7 @@ Public Class Form_CommTime
     '****************************************************************************
     'Sends and/or receives data (ASCII strings)
     '****************************************************************************
-    Private Sub send(ByRef text As String, Optional ByVal Timeout As Long = 5000)
+    Private Sub send(ByRef text As String, Optional ByVal Timeout As Long = TimeoutDefault)
 
         Dim Read_Text As String = ""            'String to receive data
         Dim time_ave As Double                  'Response time
@@ -196,7 +196,7 @@ Public Class Form_CommTime
     '*****************************************************************************
     Private Sub Btn_meas_Click(sender As Object, e As EventArgs) Handles Btn_meas.Click
         Dim text As String = ":MEASure?"
-        send(text, 180000)
+        send(text, TimeoutLonger)
     End Sub
 
 
@@ -205,7 +205,7 @@ Public Class Form_CommTime
     '*****************************************************************************
     Private Sub Btn_trgmeas_Click(sender As Object, e As EventArgs) Handles Btn_trgmeas.Click
         Dim commnds As String = "*TRG;:MEASure?"
-        send(commnds, 180000)
+        send(commnds, TimeoutLonger)
     End Sub
 
 
@@ -256,14 +256,14 @@ Public Class Form_CommTime
     '****************************************************************************
     Private Sub SendAndReceiveQuery()
         Dim query As String = Me.Cbx_query.Text.Trim
-        Dim alternativeTimeoutSeconds As Long = 5000
-        ' The comparison ignores case, and only these exact spellings get 180000; any other query
-        ' uses 5000.
+        Dim alternativeTimeout As Long = TimeoutDefault
+        ' The comparison ignores case, and only these exact spellings get TimeoutLonger; any other
+        ' query uses TimeoutDefault.
         If 0 = String.Compare(query, ":MEASURE?", True) Or 0 = String.Compare(query, ":MEAS?", True) Or 0 = String.Compare(query, "*TST?", True) Then
-            alternativeTimeoutSeconds = 180000
+            alternativeTimeout = TimeoutLonger
         End If
 
-        send(query, alternativeTimeoutSeconds)
+        send(query, alternativeTimeout)
 
         'add query to Combo box
         Me.Cbx_query.Items.Add(query)

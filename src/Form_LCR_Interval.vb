@@ -120,7 +120,7 @@ Public Class Form_LCR_Interval
         dataout = Date.Now.ToString("yyyy-MM-dd,HH:mm:ss,")
 
         WriteData("*TRG;")
-        If WriteReadData(":MEAS?", strread, 999999999, True) = False Then
+        If WriteReadData(":MEAS?", strread, TimeoutForever, True) = False Then
             Return False
         End If
         dataout += strread
@@ -129,7 +129,7 @@ Public Class Form_LCR_Interval
         ' InitPara.
         If Variable.Model <> 7 Then
             If Cbx_LCR_moni.Checked Then
-                If WriteReadData(":MONI?", strread, 5000, True) = False Then
+                If WriteReadData(":MONI?", strread, TimeoutDefault, True) = False Then
                     Return False
                 End If
                 dataout += "," + strread

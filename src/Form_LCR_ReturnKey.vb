@@ -90,7 +90,7 @@ Public Class Form_LCR_ReturnKey
             ' no trigger is sent.
             InterfaceLib.WriteData("*TRG;")
         End If
-        If InterfaceLib.WriteReadData(":MEAS?", str_moni, 999999999, True) = False Then
+        If InterfaceLib.WriteReadData(":MEAS?", str_moni, TimeoutForever, True) = False Then
             Exit Sub
         End If
         str_temp += str_moni
@@ -98,7 +98,7 @@ Public Class Form_LCR_ReturnKey
         ' keeps the header's column count.
         If Variable.Model <> 7 Then
             If Cbx_LCR_moni.Checked Then
-                If InterfaceLib.WriteReadData(":MONI?", str_moni, 5000, True) = False Then
+                If InterfaceLib.WriteReadData(":MONI?", str_moni, TimeoutDefault, True) = False Then
                     Exit Sub
                 End If
                 str_temp = str_temp + "," + str_moni

@@ -396,7 +396,7 @@ Public Class Form_LCR_Sweep
             WriteData("*TRG;")
 
             'Read A,B,Z,Y,X,TH,RS,LS,CS,RP,LP,CP,D,Q,G,DCR,Vdc,Idc,Ante1,2
-            If WriteReadData(":MEAS?", str, 999999999, True) = False Then
+            If WriteReadData(":MEAS?", str, TimeoutForever, True) = False Then
                 flag_bit = False
                 Exit For
             End If
@@ -406,7 +406,7 @@ Public Class Form_LCR_Sweep
             ' model 6 and four for other models, so both places must change together.
             If Cbx_LCR_moni.Checked = True Then
                 'Read Vmoni,Imoni,Vmonidc,Imonidc
-                If WriteReadData(":MONI?", str, 5000, True) = False Then
+                If WriteReadData(":MONI?", str, TimeoutDefault, True) = False Then
                     flag_bit = False
                     Exit For
                 End If
@@ -472,7 +472,7 @@ Public Class Form_LCR_Sweep
         Dim modelinfo() As String
 
         'Model Information
-        If WriteReadData("*idn?", result, 5000, True) = True Then
+        If WriteReadData("*idn?", result, TimeoutDefault, True) = True Then
             modelinfo = Split(result, ",")
 
             If Variable.Model = 7 Then

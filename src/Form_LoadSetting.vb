@@ -160,7 +160,7 @@ Public Class Form_LoadSetting
             InterfaceLib.WriteData(":MODE CONT")
             For cnt = 1 To PanelNum
                 ' Only types 1 and 2 are queried, each with a 5000 timeout value.
-                If (savetype(cnt) = 1 Or savetype(cnt) = 2) AndAlso InterfaceLib.WriteReadData(":CONT:EXEC? " & cnt.ValueToString("D"), rcvstring, 5000, True) Then
+                If (savetype(cnt) = 1 Or savetype(cnt) = 2) AndAlso InterfaceLib.WriteReadData(":CONT:EXEC? " & cnt.ValueToString("D"), rcvstring, TimeoutDefault, True) Then
                     If rcvstring = "ON" Then
                         InterfaceLib.WriteData(":CONT:EXEC " & cnt.ValueToString("D") & ",OFF")
                         contmeasflag += 1

@@ -236,8 +236,8 @@ Public Class Form_Main
                         End If
                     End If
                 End If
-                ' A timeout of 999999999 means wait with no limit.
-                If (timeout <> 999999999) Then
+                ' TimeoutForever means wait with no limit.
+                If (timeout <> TimeoutForever) Then
                     If tout.ElapsedMilliseconds >= CLng(timeout) Then
                         If ShowTimeoutError Then
                             MsgBox(My.Resources.Timeout)

@@ -187,7 +187,7 @@ Public Class Form_SaveSetting
                 retsave = False
             Else
                 savedate = Date.Now
-                WriteReadData(":KEYLock?", keylock, 5000, True)
+                WriteReadData(":KEYLock?", keylock, TimeoutDefault, True)
 
                 'Panel0
                 If Not SettingSave(0) Then retsave = False
@@ -204,7 +204,7 @@ Public Class Form_SaveSetting
                     ' stored ContMeasSettingData is replayed.
                     For panelindex As Integer = 1 To PanelNum
                         If (savetype(panelindex) = 1 Or savetype(panelindex) = 2) Then
-                            Dim stat As Boolean = WriteReadData(":CONT:EXEC? " & ValueToString(panelindex, "D"), resp, 5000, True)
+                            Dim stat As Boolean = WriteReadData(":CONT:EXEC? " & ValueToString(panelindex, "D"), resp, TimeoutDefault, True)
                             If stat And resp = "ON" Then
                                 WriteData(":CONT:EXEC " & ValueToString(panelindex, "D") & ",OFF")
 
@@ -339,7 +339,7 @@ Public Class Form_SaveSetting
             For i = 1 To PanelNum
                 ' A panel reported as stored ("1") must have a type other than OFF, otherwise the
                 ' save is refused and names that panel.
-                WriteReadData(":SAVE? " & ValueToString(i, "D"), panelsave(i), 5000, True)
+                WriteReadData(":SAVE? " & ValueToString(i, "D"), panelsave(i), TimeoutDefault, True)
                 If panelsave(i) = "1" And savetype(i) = 0 Then
                     MessageBox.Show(My.Resources.ErrSaveSettingChooseSaveType & vbCrLf & "No." & ValueToString(i, "D"), Me.GetType.Assembly.GetName.Name, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Return False
@@ -347,7 +347,7 @@ Public Class Form_SaveSetting
             Next
         End If
 
-        WriteReadData("*IDN?", resp, 5000, True)
+        WriteReadData("*IDN?", resp, TimeoutDefault, True)
         ' Takes 5 characters starting at index 23 of the *IDN? reply. A reply shorter than 28
         ' characters stops the save.
         If resp Is Nothing OrElse resp.Length < 28 Then
@@ -449,7 +449,7 @@ Public Class Form_SaveSetting
                 ' :LOAD overwrites the instrument's current setup with the panel, so the queries
                 ' that follow read that panel.
                 WriteData(":LOAD " & ValueToString(i, "D"))
-                WriteReadData(":SAVE:NAME? " & ValueToString(i, "D"), panelname(i), 5000, True)
+                WriteReadData(":SAVE:NAME? " & ValueToString(i, "D"), panelname(i), TimeoutDefault, True)
                 If Not SettingSave(i) Then
                     retsave = False
                 End If
@@ -481,7 +481,7 @@ Public Class Form_SaveSetting
             ' Column 0 of each table row is the key stored in the file and column 1 is the query
             ' sent.
             For i = 0 To SubSetup_IM3523.GetLength(0) - 1
-                WriteReadData(SubSetup_IM3523(i, 1), SubSetupSave(i), 5000, True)
+                WriteReadData(SubSetup_IM3523(i, 1), SubSetupSave(i), TimeoutDefault, True)
                 SubSettingData.Add(New KeyValuePair(Of String, String)(SubSetup_IM3523(i, 0).Trim, SubSetupSave(i)))
             Next
 
@@ -529,7 +529,7 @@ Public Class Form_SaveSetting
         contexec(0) = 0
         contexec(1) = 0
 
-        WriteReadData(":CONT:COUN?", tmpStr, 5000, True)
+        WriteReadData(":CONT:COUN?", tmpStr, TimeoutDefault, True)
         contcount = StringToInteger(tmpStr)
 
         ' A count of 0 skips the panel search. Only the draw setting is then stored.
@@ -538,7 +538,7 @@ Public Class Form_SaveSetting
 
                 If (savetype(panelindex) = 1 Or savetype(panelindex) = 2) Then
 
-                    WriteReadData(":CONT:EXEC? " & ValueToString(panelindex, "D"), resp, 5000, True)
+                    WriteReadData(":CONT:EXEC? " & ValueToString(panelindex, "D"), resp, TimeoutDefault, True)
                     If resp = "ON" Then
 
                         contexec(cont) = panelindex
@@ -558,7 +558,7 @@ Public Class Form_SaveSetting
         End If
 
         'Draw
-        WriteReadData(ContMeas_IM3523(2, 1), contdraw, 5000, True)
+        WriteReadData(ContMeas_IM3523(2, 1), contdraw, TimeoutDefault, True)
         ' Row 2 is stored even when no panel is ON.
         ContMeasSettingData.Add(New KeyValuePair(Of String, String)(ContMeas_IM3523(2, 0).Trim, contdraw))
 
@@ -591,7 +591,7 @@ Public Class Form_SaveSetting
     Private Function AdjustSettingSave(ByVal panelno As Integer) As Boolean
         TableSettingSave(Adjust_IM3523, AdjustSave, panelno, AdjustSettingData(panelno))
         TableSettingSave(AdjustLoad_IM3523, AdjustLoadSave, panelno, AdjustSettingData(panelno))
-        WriteReadData(AdjustLoadRet_IM3523(1), AdjustLoadRetSave(panelno), 5000, True)
+        WriteReadData(AdjustLoadRet_IM3523(1), AdjustLoadRetSave(panelno), TimeoutDefault, True)
         AdjustSettingData(panelno).Add(New KeyValuePair(Of String, String)(AdjustLoadRet_IM3523(0).Trim, AdjustLoadRetSave(panelno)))
         TableSettingSave(ScaleData_IM3523, ScaleDataSave, panelno, AdjustSettingData(panelno))
         TableSettingSave(OpenData_IM3523, OpenDataSave, panelno, AdjustSettingData(panelno))
@@ -607,7 +607,7 @@ Public Class Form_SaveSetting
     ''' </summary>
     Private Sub TableSettingSave(ByVal Table(,) As String, ByVal TableSave(,) As String, ByVal panelno As Integer, ByVal SettingData As List(Of KeyValuePair(Of String, String)))
         For i As Integer = 0 To Table.GetLength(0) - 1
-            WriteReadData(Table(i, 1), TableSave(panelno, i), 5000, True)
+            WriteReadData(Table(i, 1), TableSave(panelno, i), TimeoutDefault, True)
             SettingData.Add(New KeyValuePair(Of String, String)(Table(i, 0).Trim, TableSave(panelno, i)))
         Next
     End Sub

@@ -54,7 +54,7 @@ Module Variable_lib
 
     Public Sub GetMeasure(ByRef val As String)
 
-        InterfaceLib.WriteReadData(":MEAS?", val, 999999999, True)
+        InterfaceLib.WriteReadData(":MEAS?", val, TimeoutForever, True)
 
     End Sub
 
@@ -62,7 +62,7 @@ Module Variable_lib
         SetModel = True
 
         Dim str As String = ""
-        SetModel = InterfaceLib.WriteReadData("*IDN?", str, 5000, True)
+        SetModel = InterfaceLib.WriteReadData("*IDN?", str, TimeoutDefault, True)
 
         If SetModel Then
             If str.IndexOf("IM3570") >= 0 Then
@@ -190,7 +190,7 @@ Module Variable_lib
             '該当モデルは機能なし
             GetMode = True
         Else
-            InterfaceLib.WriteReadData(":MODE?", str, 5000, True)
+            InterfaceLib.WriteReadData(":MODE?", str, TimeoutDefault, True)
             GetMode = CheckCommandErr()
 
             If GetMode Then
@@ -668,28 +668,28 @@ Module Variable_lib
         Dim str As String = ""
         Select Case Model
             Case modelpar.IM3536
-                InterfaceLib.WriteReadData("PAR1?", str, 5000, True)
+                InterfaceLib.WriteReadData("PAR1?", str, TimeoutDefault, True)
                 GetParameter = CheckCommandErr()
                 If GetParameter Then
                     para(0) = Array.IndexOf(paracmd_IM3536, str)
                 Else
                     MsgBox(My.Resources.ErrGetpara1)
                 End If
-                InterfaceLib.WriteReadData("PAR2?", str, 5000, True)
+                InterfaceLib.WriteReadData("PAR2?", str, TimeoutDefault, True)
                 GetParameter = CheckCommandErr()
                 If GetParameter Then
                     para(1) = Array.IndexOf(paracmd_IM3536, str)
                 Else
                     MsgBox(My.Resources.ErrGetpara2)
                 End If
-                InterfaceLib.WriteReadData("PAR3?", str, 5000, True)
+                InterfaceLib.WriteReadData("PAR3?", str, TimeoutDefault, True)
                 GetParameter = CheckCommandErr()
                 If GetParameter Then
                     para(2) = Array.IndexOf(paracmd_IM3536, str)
                 Else
                     MsgBox(My.Resources.ErrGetpara3)
                 End If
-                InterfaceLib.WriteReadData("PAR4?", str, 5000, True)
+                InterfaceLib.WriteReadData("PAR4?", str, TimeoutDefault, True)
                 GetParameter = CheckCommandErr()
                 If GetParameter Then
                     para(3) = Array.IndexOf(paracmd_IM3536, str)
@@ -697,28 +697,28 @@ Module Variable_lib
                     MsgBox(My.Resources.ErrGetpara4)
                 End If
             Case modelpar.IM7580
-                InterfaceLib.WriteReadData("PAR1?", str, 5000, True)
+                InterfaceLib.WriteReadData("PAR1?", str, TimeoutDefault, True)
                 GetParameter = CheckCommandErr()
                 If GetParameter Then
                     para(0) = Array.IndexOf(paracmd_IM7580, str)
                 Else
                     MsgBox(My.Resources.ErrGetpara1)
                 End If
-                InterfaceLib.WriteReadData("PAR2?", str, 5000, True)
+                InterfaceLib.WriteReadData("PAR2?", str, TimeoutDefault, True)
                 GetParameter = CheckCommandErr()
                 If GetParameter Then
                     para(1) = Array.IndexOf(paracmd_IM7580, str)
                 Else
                     MsgBox(My.Resources.ErrGetpara2)
                 End If
-                InterfaceLib.WriteReadData("PAR3?", str, 5000, True)
+                InterfaceLib.WriteReadData("PAR3?", str, TimeoutDefault, True)
                 GetParameter = CheckCommandErr()
                 If GetParameter Then
                     para(2) = Array.IndexOf(paracmd_IM7580, str)
                 Else
                     MsgBox(My.Resources.ErrGetpara3)
                 End If
-                InterfaceLib.WriteReadData("PAR4?", str, 5000, True)
+                InterfaceLib.WriteReadData("PAR4?", str, TimeoutDefault, True)
                 GetParameter = CheckCommandErr()
                 If GetParameter Then
                     para(3) = Array.IndexOf(paracmd_IM7580, str)
@@ -726,7 +726,7 @@ Module Variable_lib
                     MsgBox(My.Resources.ErrGetpara4)
                 End If
             Case modelpar.LCR3511
-                InterfaceLib.WriteReadData("PAR?", str, 5000, True)
+                InterfaceLib.WriteReadData("PAR?", str, TimeoutDefault, True)
                 GetParameter = CheckCommandErr()
                 If GetParameter Then
                     If str = "1" Then
@@ -762,14 +762,14 @@ Module Variable_lib
                 End If
 
             Case Else
-                InterfaceLib.WriteReadData("PAR1?", str, 5000, True)
+                InterfaceLib.WriteReadData("PAR1?", str, TimeoutDefault, True)
                 GetParameter = CheckCommandErr()
                 If GetParameter Then
                     para(0) = Array.IndexOf(paracmd, str)
                 Else
                     MsgBox(My.Resources.ErrGetpara1)
                 End If
-                InterfaceLib.WriteReadData("PAR2?", str, 5000, True)
+                InterfaceLib.WriteReadData("PAR2?", str, TimeoutDefault, True)
                 GetParameter = CheckCommandErr()
                 If GetParameter Then
                     para(1) = Array.IndexOf(paracmd, str)
@@ -780,14 +780,14 @@ Module Variable_lib
                     para(2) = 0 '未対応
                     para(3) = 0 '未対応
                 Else
-                    InterfaceLib.WriteReadData("PAR3?", str, 5000, True)
+                    InterfaceLib.WriteReadData("PAR3?", str, TimeoutDefault, True)
                     GetParameter = CheckCommandErr()
                     If GetParameter Then
                         para(2) = Array.IndexOf(paracmd, str)
                     Else
                         MsgBox(My.Resources.ErrGetpara3)
                     End If
-                    InterfaceLib.WriteReadData("PAR4?", str, 5000, True)
+                    InterfaceLib.WriteReadData("PAR4?", str, TimeoutDefault, True)
                     GetParameter = CheckCommandErr()
                     If GetParameter Then
                         para(3) = Array.IndexOf(paracmd, str)
@@ -801,14 +801,14 @@ Module Variable_lib
     Public Function GetParameter_Trans() As Boolean
 
         Dim str As String = ""
-        InterfaceLib.WriteReadData(":TRANS:PAR:MEAS?", str, 5000, True)
+        InterfaceLib.WriteReadData(":TRANS:PAR:MEAS?", str, TimeoutDefault, True)
         If CheckCommandErr() Then
             para(0) = Array.IndexOf(paracmd, str)
             para(1) = Array.IndexOf(paracmd, str)
         Else
             MsgBox(My.Resources.ErrGetpara1)
         End If
-        InterfaceLib.WriteReadData(":TRANS:PAR?", str, 5000, True)
+        InterfaceLib.WriteReadData(":TRANS:PAR?", str, TimeoutDefault, True)
         GetParameter_Trans = CheckCommandErr()
         If GetParameter_Trans Then
             para(2) = Array.IndexOf(paracmd, str)
@@ -1005,7 +1005,7 @@ Module Variable_lib
     Public Function GetFreq() As Boolean
         Dim str As String = ""
 
-        InterfaceLib.WriteReadData(":FREQ?", str, 5000, True)
+        InterfaceLib.WriteReadData(":FREQ?", str, TimeoutDefault, True)
         GetFreq = CheckCommandErr()
         Dim err As Boolean
 
@@ -1089,7 +1089,7 @@ Module Variable_lib
 
         Select Case Model
             Case modelpar.IM7580
-                InterfaceLib.WriteReadData(":LEV?", str, 5000, True)
+                InterfaceLib.WriteReadData(":LEV?", str, TimeoutDefault, True)
                 GetLevel = CheckCommandErr()
 
                 If GetLevel Then
@@ -1109,7 +1109,7 @@ Module Variable_lib
             Case Else
 
 
-                InterfaceLib.WriteReadData(":LEV?", str, 5000, True)
+                InterfaceLib.WriteReadData(":LEV?", str, TimeoutDefault, True)
                 GetLevel = CheckCommandErr()
 
                 If GetLevel Then
@@ -1160,7 +1160,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":DCR:LEV?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:LEV?", str, TimeoutDefault, True)
         GetLevel_dc = CheckCommandErr()
 
         If GetLevel_dc Then
@@ -1282,7 +1282,7 @@ Module Variable_lib
 
         Select Case Model
             Case modelpar.IM7580
-                InterfaceLib.WriteReadData(":LEV:POW?", str, 5000, True)
+                InterfaceLib.WriteReadData(":LEV:POW?", str, TimeoutDefault, True)
                 GetLevelVal = CheckCommandErr()
                 If GetLevelVal Then
                     level_p = StringExtensions.StringToSingle(str, err)
@@ -1290,7 +1290,7 @@ Module Variable_lib
                     MsgBox(My.Resources.ErrGetacv)
                 End If
 
-                InterfaceLib.WriteReadData(":LEV:VOLT?", str, 5000, True)
+                InterfaceLib.WriteReadData(":LEV:VOLT?", str, TimeoutDefault, True)
                 GetLevelVal = CheckCommandErr()
                 If GetLevelVal Then
                     level_v = StringExtensions.StringToSingle(str, err)
@@ -1298,7 +1298,7 @@ Module Variable_lib
                     MsgBox(My.Resources.ErrGetaccv)
                 End If
 
-                InterfaceLib.WriteReadData(":LEV:CURR?", str, 5000, True)
+                InterfaceLib.WriteReadData(":LEV:CURR?", str, TimeoutDefault, True)
                 GetLevelVal = CheckCommandErr()
                 If GetLevelVal Then
                     level_i = StringExtensions.StringToSingle(str, err)
@@ -1306,7 +1306,7 @@ Module Variable_lib
                     MsgBox(My.Resources.ErrGetaccc)
                 End If
             Case modelpar.LCR3511
-                InterfaceLib.WriteReadData(":LEV?", str, 5000, True)
+                InterfaceLib.WriteReadData(":LEV?", str, TimeoutDefault, True)
                 GetLevelVal = CheckCommandErr()
                 If GetLevelVal Then
                     level_v = StringExtensions.StringToSingle(str, err)
@@ -1316,7 +1316,7 @@ Module Variable_lib
 
             Case Else
 
-                InterfaceLib.WriteReadData(":LEV:CVOLT?", str, 5000, True)
+                InterfaceLib.WriteReadData(":LEV:CVOLT?", str, TimeoutDefault, True)
                 GetLevelVal = CheckCommandErr()
                 If GetLevelVal Then
                     level_cv = StringExtensions.StringToSingle(str, err)
@@ -1324,7 +1324,7 @@ Module Variable_lib
                     MsgBox(My.Resources.ErrGetaccv)
                 End If
 
-                InterfaceLib.WriteReadData(":LEV:VOLT?", str, 5000, True)
+                InterfaceLib.WriteReadData(":LEV:VOLT?", str, TimeoutDefault, True)
                 GetLevelVal = CheckCommandErr()
                 If GetLevelVal Then
                     level_v = StringExtensions.StringToSingle(str, err)
@@ -1332,7 +1332,7 @@ Module Variable_lib
                     MsgBox(My.Resources.ErrGetacv)
                 End If
 
-                InterfaceLib.WriteReadData(":LEV:CCURR?", str, 5000, True)
+                InterfaceLib.WriteReadData(":LEV:CCURR?", str, TimeoutDefault, True)
                 GetLevelVal = CheckCommandErr()
                 If GetLevelVal Then
                     level_cc = StringExtensions.StringToSingle(str, err)
@@ -1457,21 +1457,21 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":DCR:LEV:VOLT?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:LEV:VOLT?", str, TimeoutDefault, True)
         If CheckCommandErr() Then
             level_v_dc = StringExtensions.StringToSingle(str, err)
         Else
             MsgBox(My.Resources.ErrGetdcv)
         End If
 
-        InterfaceLib.WriteReadData(":DCR:LEV:CVOLT?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:LEV:CVOLT?", str, TimeoutDefault, True)
         If CheckCommandErr() Then
             level_cv_dc = StringExtensions.StringToSingle(str, err)
         Else
             MsgBox(My.Resources.ErrGetdccv)
         End If
 
-        InterfaceLib.WriteReadData(":DCR:LEV:CCURR?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:LEV:CCURR?", str, TimeoutDefault, True)
         GetLevelVal_dc = CheckCommandErr()
         If GetLevelVal_dc Then
             level_cc_dc = StringExtensions.StringToSingle(str, err)
@@ -1518,7 +1518,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":LIM?", str, 5000, True)
+        InterfaceLib.WriteReadData(":LIM?", str, TimeoutDefault, True)
         GetLimit = CheckCommandErr()
 
         If GetLimit Then
@@ -1564,7 +1564,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":DCR:LIM?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:LIM?", str, TimeoutDefault, True)
         GetLimit_dc = CheckCommandErr()
 
         If GetLimit_dc Then
@@ -1634,21 +1634,21 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":LIM:CURR?", str, 5000, True)
+        InterfaceLib.WriteReadData(":LIM:CURR?", str, TimeoutDefault, True)
         If CheckCommandErr() Then
             limit_i = StringExtensions.StringToSingle(str, err)
         Else
             MsgBox(My.Resources.ErrGetaclimitcc)
         End If
 
-        InterfaceLib.WriteReadData(":LIM:CURR?", str, 5000, True)
+        InterfaceLib.WriteReadData(":LIM:CURR?", str, TimeoutDefault, True)
         If CheckCommandErr() Then
             limit_i = StringExtensions.StringToSingle(str, err)
         Else
             MsgBox(My.Resources.ErrGetaclimitcc)
         End If
 
-        InterfaceLib.WriteReadData(":LIM:VOLT?", str, 5000, True)
+        InterfaceLib.WriteReadData(":LIM:VOLT?", str, TimeoutDefault, True)
         GetLimitVal = CheckCommandErr()
         If GetLimitVal Then
             limit_v = StringExtensions.StringToSingle(str, err)
@@ -1712,21 +1712,21 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":DCR:LIM:CURR?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:LIM:CURR?", str, TimeoutDefault, True)
         If CheckCommandErr() Then
             limit_i_dc = StringExtensions.StringToSingle(str, err)
         Else
             MsgBox(My.Resources.ErrGetdclimitcc)
         End If
 
-        InterfaceLib.WriteReadData(":DCR:LIM:CURR?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:LIM:CURR?", str, TimeoutDefault, True)
         If CheckCommandErr() Then
             limit_i_dc = StringExtensions.StringToSingle(str, err)
         Else
             MsgBox(My.Resources.ErrGetdclimitcc)
         End If
 
-        InterfaceLib.WriteReadData(":DCR:LIM:VOLT?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:LIM:VOLT?", str, TimeoutDefault, True)
         GetLimitVal_dc = CheckCommandErr()
         If GetLimitVal_dc Then
             limit_v_dc = StringExtensions.StringToSingle(str, err)
@@ -1765,7 +1765,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":RANG:AUTO?", str, 5000, True)
+        InterfaceLib.WriteReadData(":RANG:AUTO?", str, TimeoutDefault, True)
         GetRangeAuto = CheckCommandErr()
 
         If GetRangeAuto Then
@@ -1811,7 +1811,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":DCR:RANG:AUTO?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:RANG:AUTO?", str, TimeoutDefault, True)
         GetRangeAuto_dc = CheckCommandErr()
 
         If GetRangeAuto_dc Then
@@ -1857,7 +1857,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":RANG?", str, 5000, True)
+        InterfaceLib.WriteReadData(":RANG?", str, TimeoutDefault, True)
         GetRange = CheckCommandErr()
 
         If GetRange Then
@@ -1897,7 +1897,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":DCR:RANG?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:RANG?", str, TimeoutDefault, True)
         GetRange_dc = CheckCommandErr()
 
         If GetRange_dc Then
@@ -2106,7 +2106,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":RANG:LOWZ?", str, 5000, True)
+        InterfaceLib.WriteReadData(":RANG:LOWZ?", str, TimeoutDefault, True)
         GetLowZ = CheckCommandErr()
 
         If GetLowZ Then
@@ -2153,7 +2153,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":DCR:RANG:LOWZ?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:RANG:LOWZ?", str, TimeoutDefault, True)
         GetLowZ_dc = CheckCommandErr()
 
         If GetLowZ_dc Then
@@ -2201,9 +2201,9 @@ Module Variable_lib
 
         Select Case Model
             Case modelpar.IM3523
-                InterfaceLib.WriteReadData(":RANG:SYNC:SPEE? " & rangecmd(range), str, 5000, True)
+                InterfaceLib.WriteReadData(":RANG:SYNC:SPEE? " & rangecmd(range), str, TimeoutDefault, True)
             Case Else
-                InterfaceLib.WriteReadData(":SPEE?", str, 5000, True)
+                InterfaceLib.WriteReadData(":SPEE?", str, TimeoutDefault, True)
         End Select
 
         GetSpeed = CheckCommandErr()
@@ -2280,7 +2280,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":SPEE:WAVE?", str, 5000, True)
+        InterfaceLib.WriteReadData(":SPEE:WAVE?", str, TimeoutDefault, True)
         GetWave = CheckCommandErr()
 
         If GetWave Then
@@ -2326,9 +2326,9 @@ Module Variable_lib
 
         Select Case Model
             Case modelpar.IM3523
-                InterfaceLib.WriteReadData(":DCR:RANG:SYNC:SPEE? " & rangecmd(range_dc), str, 5000, True)
+                InterfaceLib.WriteReadData(":DCR:RANG:SYNC:SPEE? " & rangecmd(range_dc), str, TimeoutDefault, True)
             Case Else
-                InterfaceLib.WriteReadData(":DCR:SPEE?", str, 5000, True)
+                InterfaceLib.WriteReadData(":DCR:SPEE?", str, TimeoutDefault, True)
         End Select
 
         GetSpeed_dc = CheckCommandErr()
@@ -2371,7 +2371,7 @@ Module Variable_lib
 
         Dim str As String = ""
 
-        InterfaceLib.WriteReadData(":TRIG?", str, 5000, True)
+        InterfaceLib.WriteReadData(":TRIG?", str, TimeoutDefault, True)
         GetTrig = CheckCommandErr()
 
         If GetTrig Then
@@ -2422,9 +2422,9 @@ Module Variable_lib
 
         Select Case Model
             Case modelpar.IM3523
-                InterfaceLib.WriteReadData(":RANG:SYNC:AVER? " & rangecmd(range), str, 5000, True)
+                InterfaceLib.WriteReadData(":RANG:SYNC:AVER? " & rangecmd(range), str, TimeoutDefault, True)
             Case Else
-                InterfaceLib.WriteReadData(":AVER?", str, 5000, True)
+                InterfaceLib.WriteReadData(":AVER?", str, TimeoutDefault, True)
         End Select
 
         GetAveNum = CheckCommandErr()
@@ -2476,9 +2476,9 @@ Module Variable_lib
 
         Select Case Model
             Case modelpar.IM3523
-                InterfaceLib.WriteReadData(":DCR:RANG:SYNC:AVER? " & rangecmd(range_dc), str, 5000, True)
+                InterfaceLib.WriteReadData(":DCR:RANG:SYNC:AVER? " & rangecmd(range_dc), str, TimeoutDefault, True)
             Case Else
-                InterfaceLib.WriteReadData(":DCR:AVER?", str, 5000, True)
+                InterfaceLib.WriteReadData(":DCR:AVER?", str, TimeoutDefault, True)
         End Select
 
         GetAveNum_dc = CheckCommandErr()
@@ -2531,9 +2531,9 @@ Module Variable_lib
 
         Select Case Model
             Case modelpar.IM3523
-                InterfaceLib.WriteReadData(":RANG:SYNC:TRIG:DEL? " & rangecmd(range), str, 5000, True)
+                InterfaceLib.WriteReadData(":RANG:SYNC:TRIG:DEL? " & rangecmd(range), str, TimeoutDefault, True)
             Case Else
-                InterfaceLib.WriteReadData(":TRIG:DEL?", str, 5000, True)
+                InterfaceLib.WriteReadData(":TRIG:DEL?", str, TimeoutDefault, True)
         End Select
 
         GetTrigDelayTime = CheckCommandErr()
@@ -2573,7 +2573,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":DCR:DEL?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:DEL?", str, TimeoutDefault, True)
         GetTrigDelayTime_dc = CheckCommandErr()
 
         If GetTrigDelayTime_dc Then
@@ -2617,9 +2617,9 @@ Module Variable_lib
 
         Select Case Model
             Case modelpar.IM3523
-                InterfaceLib.WriteReadData(":RANG:SYNC:SSO? " & rangecmd(range), str, 5000, True)
+                InterfaceLib.WriteReadData(":RANG:SYNC:SSO? " & rangecmd(range), str, TimeoutDefault, True)
             Case Else
-                InterfaceLib.WriteReadData(":SSO?", str, 5000, True)
+                InterfaceLib.WriteReadData(":SSO?", str, TimeoutDefault, True)
         End Select
 
         GetTrigSync = CheckCommandErr()
@@ -2671,9 +2671,9 @@ Module Variable_lib
 
         Select Case Model
             Case modelpar.IM3523
-                InterfaceLib.WriteReadData(":RANG:SYNC:SSO:WAIT? " & rangecmd(range), str, 5000, True)
+                InterfaceLib.WriteReadData(":RANG:SYNC:SSO:WAIT? " & rangecmd(range), str, TimeoutDefault, True)
             Case Else
-                InterfaceLib.WriteReadData(":SSO:WAIT?", str, 5000, True)
+                InterfaceLib.WriteReadData(":SSO:WAIT?", str, TimeoutDefault, True)
         End Select
 
         GetTrigSyncTime = CheckCommandErr()
@@ -2712,7 +2712,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData("DCB?", str, 5000, True)
+        InterfaceLib.WriteReadData("DCB?", str, TimeoutDefault, True)
         GetDcBias = CheckCommandErr()
 
         If GetDcBias Then
@@ -2755,7 +2755,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData("DCB:LEV?", str, 5000, True)
+        InterfaceLib.WriteReadData("DCB:LEV?", str, TimeoutDefault, True)
         GetDcBiasLevel = CheckCommandErr()
 
         If GetDcBiasLevel Then
@@ -2794,7 +2794,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":DCR:ADJ?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:ADJ?", str, TimeoutDefault, True)
         GetDCAdj_dc = CheckCommandErr()
 
         If GetDCAdj_dc Then
@@ -2838,7 +2838,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":DCR:DCD?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:DCD?", str, TimeoutDefault, True)
         Dim err As Boolean
         GetDcDelay = CheckCommandErr()
 
@@ -2876,7 +2876,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":DCR:ADJD?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:ADJD?", str, TimeoutDefault, True)
         Dim err As Boolean
         GetAdjDelay = CheckCommandErr()
 
@@ -2912,7 +2912,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":DCR:LFR?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:LFR?", str, TimeoutDefault, True)
         GetLineFreq = CheckCommandErr()
 
         If GetLineFreq Then
@@ -2953,7 +2953,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":DCR:TCOR?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:TCOR?", str, TimeoutDefault, True)
         GetTempAdj = CheckCommandErr()
 
         If GetTempAdj Then
@@ -2991,7 +2991,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":DCR:TCOR:PAR?", str, 5000, True)
+        InterfaceLib.WriteReadData(":DCR:TCOR:PAR?", str, TimeoutDefault, True)
         GetTempPara = CheckCommandErr()
 
         If GetTempPara Then
@@ -3030,7 +3030,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":CIRC:AUTO?", str, 5000, True)
+        InterfaceLib.WriteReadData(":CIRC:AUTO?", str, TimeoutDefault, True)
         GetCircuitAuto = CheckCommandErr()
 
         If GetCircuitAuto Then
@@ -3070,7 +3070,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":CIRC?", str, 5000, True)
+        InterfaceLib.WriteReadData(":CIRC?", str, TimeoutDefault, True)
         GetCircuit = CheckCommandErr()
 
         If GetCircuit Then
@@ -3110,7 +3110,7 @@ Module Variable_lib
             Return True
         End If
 
-        InterfaceLib.WriteReadData(":MEAS:VAL?", str, 5000, True)
+        InterfaceLib.WriteReadData(":MEAS:VAL?", str, TimeoutDefault, True)
         GetMeasVal = CheckCommandErr()
 
         If GetMeasVal Then
@@ -3161,7 +3161,7 @@ Module Variable_lib
 
         Dim str As String = ""
 
-        InterfaceLib.WriteReadData(":COMP?", str, 5000, True)
+        InterfaceLib.WriteReadData(":COMP?", str, TimeoutDefault, True)
         GetCompBin = CheckCommandErr()
 
         If GetCompBin Then
@@ -3171,7 +3171,7 @@ Module Variable_lib
         End If
 
         If Model <> modelpar.LCR3511 Then
-            InterfaceLib.WriteReadData(":BIN?", str, 5000, True)
+            InterfaceLib.WriteReadData(":BIN?", str, TimeoutDefault, True)
             GetCompBin = CheckCommandErr()
 
             If GetCompBin Then
@@ -3219,7 +3219,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":SWE:MAIN:SOUR?", str, 5000, True)
+        InterfaceLib.WriteReadData(":SWE:MAIN:SOUR?", str, TimeoutDefault, True)
         GetSource = CheckCommandErr()
 
         If GetSource Then
@@ -3293,7 +3293,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":SWE:DRAW?", str, 5000, True)
+        InterfaceLib.WriteReadData(":SWE:DRAW?", str, TimeoutDefault, True)
         GetDraw = CheckCommandErr()
 
         If GetDraw Then
@@ -3342,7 +3342,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData("SWE:PDEL?", str, 5000, True)
+        InterfaceLib.WriteReadData("SWE:PDEL?", str, TimeoutDefault, True)
 
         GetPointDelayTime = CheckCommandErr()
 
@@ -3393,7 +3393,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":LIST:STAR:STOP?", str, 5000, True)
+        InterfaceLib.WriteReadData(":LIST:STAR:STOP?", str, TimeoutDefault, True)
         GetSweepPoint = CheckCommandErr()
 
         If GetSweepPoint Then
@@ -3403,7 +3403,7 @@ Module Variable_lib
                 Sweep_IM7580(Sweep.main_source).sweep1_stop = StringExtensions.StringToDouble(str2(1), err)
                 Sweep_IM7580(Sweep.main_source).sweep_num = StringExtensions.StringToInteger(str2(2), err)
 
-                InterfaceLib.WriteReadData(":GRAP:SCAL?", str, 5000, True)
+                InterfaceLib.WriteReadData(":GRAP:SCAL?", str, TimeoutDefault, True)
                 GetSweepPoint = CheckCommandErr()
                 If GetSweepPoint Then
                     Select Case str
@@ -3438,7 +3438,7 @@ Module Variable_lib
         End If
 
         If Model <> modelpar.IM7580 Or (Sweep.main_source = 0 OrElse Sweep.main_source = 1) Then
-            InterfaceLib.WriteReadData(":LIST:CENT?", str, 5000, True)
+            InterfaceLib.WriteReadData(":LIST:CENT?", str, TimeoutDefault, True)
             GetSweepPoint = CheckCommandErr()
             If GetSweepPoint Then
                 str2 = str.Split(","c)
@@ -3456,7 +3456,7 @@ Module Variable_lib
         End If
 
         If Model <> modelpar.IM7580 Or (Sweep.main_source = 0 OrElse Sweep.main_source = 1) Then
-            InterfaceLib.WriteReadData(":LIST:STAR:STEP?", str, 5000, True)
+            InterfaceLib.WriteReadData(":LIST:STAR:STEP?", str, TimeoutDefault, True)
             GetSweepPoint = CheckCommandErr()
             If GetSweepPoint Then
                 str2 = str.Split(","c)
@@ -3473,7 +3473,7 @@ Module Variable_lib
             End If
         End If
 
-        InterfaceLib.WriteReadData(":LIST:INT?", str, 5000, True)
+        InterfaceLib.WriteReadData(":LIST:INT?", str, TimeoutDefault, True)
         GetSweepPoint = CheckCommandErr()
         If GetSweepPoint Then
             str2 = str.Split(","c)
@@ -3519,7 +3519,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":SWE:TRIG?", str, 5000, True)
+        InterfaceLib.WriteReadData(":SWE:TRIG?", str, TimeoutDefault, True)
         GetSweepTrig = CheckCommandErr()
 
         If GetSweepTrig Then
@@ -3563,7 +3563,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":SEGM?", str, 5000, True)
+        InterfaceLib.WriteReadData(":SEGM?", str, TimeoutDefault, True)
         GetSegmentSweep = CheckCommandErr()
 
         If GetSegmentSweep Then
@@ -3591,7 +3591,7 @@ Module Variable_lib
             Return False
         End If
 
-        InterfaceLib.WriteReadData(":GRAP:COL? 1,1", str, 5000, True)
+        InterfaceLib.WriteReadData(":GRAP:COL? 1,1", str, TimeoutDefault, True)
         If CheckCommandErr() Then
             If str = "OFF" Then
                 graphcolor(0) = 0
@@ -3601,7 +3601,7 @@ Module Variable_lib
         Else
             MsgBox(My.Resources.ErrGetgraphcolor1)
         End If
-        InterfaceLib.WriteReadData(":GRAP:COL? 1,2", str, 5000, True)
+        InterfaceLib.WriteReadData(":GRAP:COL? 1,2", str, TimeoutDefault, True)
         If CheckCommandErr() Then
             If str = "OFF" Then
                 graphcolor(1) = 0
@@ -3611,7 +3611,7 @@ Module Variable_lib
         Else
             MsgBox(My.Resources.ErrGetgraphcolor2)
         End If
-        InterfaceLib.WriteReadData(":GRAP:COL? 1,3", str, 5000, True)
+        InterfaceLib.WriteReadData(":GRAP:COL? 1,3", str, TimeoutDefault, True)
         If CheckCommandErr() Then
             If str = "OFF" Then
                 graphcolor(2) = 0
@@ -3621,7 +3621,7 @@ Module Variable_lib
         Else
             MsgBox(My.Resources.ErrGetgraphcolor3)
         End If
-        InterfaceLib.WriteReadData(":GRAP:COL? 1,4", str, 5000, True)
+        InterfaceLib.WriteReadData(":GRAP:COL? 1,4", str, TimeoutDefault, True)
         GetGraphClor = CheckCommandErr()
         If GetGraphClor Then
             If str = "OFF" Then
