@@ -238,7 +238,7 @@ Public Class Form_Main
                 End If
                 ' TimeoutForever means wait with no limit.
                 If (timeout <> TimeoutForever) Then
-                    If tout.ElapsedMilliseconds >= CLng(timeout) Then
+                    If tout.ElapsedMilliseconds >= timeout Then
                         If ShowTimeoutError Then
                             MsgBox(My.Resources.Timeout)
                         End If
