@@ -973,7 +973,7 @@ Public Class Form_LCR_Set
                 Dim tmpFreq As Double
                 ' Model 6 shows the frequency in MHz: a stored 1,000,000 Hz displays as "1.0000".
                 ' OK multiplies the text back by 1,000,000.
-                tmpFreq = CDbl(Variable.freq) / 1000000
+                tmpFreq = Variable.freq / 1000000
                 Tbx_LCR_FREQ.Text = tmpFreq.ValueToString("F4")
                 Lbl_LCR_FREQ_unit.Text = "MHz"
             Case 7
