@@ -447,7 +447,6 @@ EndProcess:
                 ' IM7580 ignores the range and always reports 0.1 to 5000 Ω.
                 min = 0.1
 
-                'Defect No.69
                 '※IM7580上限レンジは5000Ω可変
                 max = 5000
 
