@@ -128,19 +128,19 @@ Module GPIB
         ' The caller must allocate RecvData with room for RecvLength bytes. Reads repeat until
         ' RecvLength bytes from the device have been copied into it.
         Dim mydata(RecvLength - 1) As Byte
-        Dim butTotalCount As Integer = RecvLength
+        Dim RemainingCount As Integer = RecvLength
         Dim ReceiveCount As Integer = 0
         Dim i As Integer
         Dim bRetValue As Boolean = True
 
         Try
             Do
-                mydata = GpibDevice.ReadByteArray(butTotalCount)
+                mydata = GpibDevice.ReadByteArray(RemainingCount)
                 For i = 0 To GpibDevice.LastCount - 1
                     RecvData(ReceiveCount + i) = mydata(i)
                 Next
                 ReceiveCount = ReceiveCount + GpibDevice.LastCount
-                butTotalCount = butTotalCount - GpibDevice.LastCount
+                RemainingCount = RemainingCount - GpibDevice.LastCount
             Loop Until ReceiveCount = RecvLength
 
         Catch ex As Exception
