@@ -1319,8 +1319,8 @@ Module Variable
     ''' Turns a trailing four-character exponent into an SI prefix. It looks the exponent up in
     ''' expStr and takes the isoStr entry at the same index, so "1.2345E-03" becomes "1.2345m" and
     ''' "12.34E+00" becomes "12.34". Only an uppercase E starts the lookup; any other text comes
-    ''' back unchanged. An exponent that isn't in expStr, such as "E-21" or a three-digit one, makes
-    ''' num -1, and isoStr(-1) then throws IndexOutOfRangeException. A value of Nothing throws at
+    ''' back unchanged. An exponent that isn't in expStr, such as "E-21", a three-digit one or the
+    ''' E+33 of a display-out value, leaves the text unchanged too. A value of Nothing throws at
     ''' IndexOf.
     ''' </summary>
     Public Function ConvertExp(ByVal value As String) As String
@@ -1332,7 +1332,7 @@ Module Variable
             num = Array.IndexOf(expStr, str)
             ' Replace swaps every occurrence of the exponent text in the string, not only the
             ' trailing one.
-            value = value.Replace(str, isoStr(num))
+            If num >= 0 Then value = value.Replace(str, isoStr(num))
         End If
         Return value
     End Function

@@ -117,11 +117,13 @@ Public Class LcrScreenTests
     <Fact>
     Public Sub TrigMeasuresOnceAndShowsValuesWithPrefixAndUnit()
         Using sim As New SimulatedInstrument("IM3570"), trans As New SimulatedInstrument("IM3533")
-            Dim shown As New List(Of String()), before As Integer, beforeTrans As Integer
+            Dim shown As New List(Of String()), before As Integer, beforeTrans As Integer, displayOut As String = Nothing, flag As Boolean
             OnScreen(sim, "No", Sub(f)
                                     before = sim.Received().Count
                                     f.Btn_LCR_trig.PerformClick()
                                     shown.Add(Results(f))
+                                    ' Display out in LCR mode: its E+33 has no prefix, so the value stays as sent.
+                                    displayOut = Variable.ConvertMeasureValue(Variable.DSPOUT, "9.99999E+33", Variable.para(0), flag)
                                     ' Held at the 100 mohm range the part is out of range.
                                     sim.Query(":RANG 1")
                                     f.Btn_LCR_trig.PerformClick()
@@ -137,6 +139,7 @@ Public Class LcrScreenTests
             Assert.Equal({"*TRG", ":MEAS?", "*TRG", ":MEAS?"}, sim.Received().Skip(before).Take(4))
             Assert.Equal({"128.68706ohm", "", "-48.76741deg", ""}, shown(0))
             Assert.Equal({"OVERFLOW", "", "OVERFLOW", ""}, shown(1))
+            Assert.Equal("9.99999E+33", displayOut)
             ' TRIG2 measures the secondary only; TRIG1 then the primary, and the ratio follows.
             Assert.Equal({"*TRG 2", ":MEAS?", "*TRG 1", ":MEAS?"}, trans.Received().Skip(beforeTrans).Take(4))
             Assert.Equal({" --- ", "6.00000mH", " --- ", ""}, shown(2))
